@@ -103,6 +103,9 @@ Partial Public Class TextItem
         End Set
     End Property
 
+    Public Sub New()
+        _sf = New StringFormat
+    End Sub
     ''' <summary>
     ''' Creates a new TextItem Object to be printed on the PrintableHeaderFooterArea.
     ''' </summary>

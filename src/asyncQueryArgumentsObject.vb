@@ -149,3 +149,22 @@ Public Class MySQLrestoreProgressInfo
     Public Property errors As New List(Of String)
 
 End Class
+
+''' <summary>
+''' Result of one asynchronous query, handed to its runIfDone delegate.
+''' </summary>
+Public Class asyncQueryResultObject
+    Public dTable As DataTable
+    Public executionTime As TimeSpan
+    Public runIfDoneDelegate As clsDBconnector.asyncQueryLoaded
+End Class
+
+''' <summary>
+''' Result of an asynchronous insert, dump or restore, handed to its runIfDone delegate.
+''' </summary>
+Public Class asyncInsertResultObject
+    Public affectedRows As Integer
+    Public executionTime As TimeSpan
+    Public cancel As Boolean
+    Public runIfDoneDelegate As clsDBconnector.asyncNonQueryLoaded
+End Class

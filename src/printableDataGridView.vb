@@ -9,6 +9,13 @@ Public Class printableDataGridView
     Private _orgGrid As DataGridView
     Private _PrintRange As PrintRangeEnum
 
+    Public Sub New(ByVal grid As DataGridView)
+        _orgGrid = grid
+        _printRows = New List(Of DataGridViewRow)
+        _printColumns = New List(Of DataGridViewColumn)
+        PrintRange = PrintRangeEnum.printAll
+    End Sub
+
     ''' <summary>
     ''' Counts only the rows picked by PrintRange, which can be fewer than the rows of the grid.
     ''' </summary>

@@ -1,0 +1,3 @@
+Public Class frmAdjust2
+
+End Class

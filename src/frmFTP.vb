@@ -1,0 +1,3 @@
+Public Class frmFTP
+
+End Class

@@ -1,0 +1,3 @@
+Public Class frmGrid
+    Public mustRefresh As Boolean
+End Class
