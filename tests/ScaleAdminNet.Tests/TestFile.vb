@@ -1,0 +1,35 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Sets the program's globals as Sub Main and frmMain do: db on the template ScaleAdmin.odb beside
+''' the program, texte loaded, and db1 on a fresh working file copied from the template.
+''' </summary>
+Public Module TestFile
+    Public ReadOnly ProgramFolder As String = Path.GetDirectoryName(New Uri(GetType(frmMain).Assembly.CodeBase).LocalPath)
+    Public ReadOnly Template As String = Path.Combine(ProgramFolder, "ScaleAdmin.odb")
+
+    Public Function NewWorkingFile() As String
+        db_Filename = Template
+        Connect_Database(db)
+        Dim dts As DataTable = db.queryDatatable("SELECT Text FROM text WHERE textnumber > 0 AND idLanguage = " & idLanguage & " ORDER BY textnumber", "")
+        ReDim texte(dts.Rows.Count)
+        For i As Integer = 0 To dts.Rows.Count - 1
+            texte(i + 1) = dts.Rows(i)("Text")
+        Next
+        db_Filename = Path.Combine(Path.GetTempPath(), "scaleadmin-test-" & Guid.NewGuid.ToString("N") & ".sdb")
+        File.Copy(Template, db_Filename)
+        Connect_Database(db1)
+        Return db_Filename
+    End Function
+
+    ''' <summary>Runs Windows Forms events until done returns True or the seconds run out.</summary>
+    Public Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 15) As Boolean
+        Dim deadline As Date = Now.AddSeconds(seconds)
+        Do Until done()
+            If Now > deadline Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
+End Module
