@@ -22,14 +22,25 @@ Public Module TestFile
         Return db_Filename
     End Function
 
-    ''' <summary>Runs Windows Forms events until done returns True or the seconds run out.</summary>
+    ''' <summary>
+    ''' Runs Windows Forms events until done returns True or the seconds run out. A throw counts as
+    ''' not done yet, as when another process holds the database locked for a moment.
+    ''' </summary>
     Public Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 15) As Boolean
         Dim deadline As Date = Now.AddSeconds(seconds)
-        Do Until done()
+        Do Until Succeeds(done)
             If Now > deadline Then Return False
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         Loop
         Return True
+    End Function
+
+    Private Function Succeeds(ByVal done As Func(Of Boolean)) As Boolean
+        Try
+            Return done()
+        Catch
+            Return False
+        End Try
     End Function
 End Module
