@@ -203,7 +203,7 @@ Public Class frmPrint
 
         If table.Rows.Count > 0 Then
             ReDim Groups(table.Rows.Count)
-            For i As Integer = 1 To table.Rows.Count - 1
+            For i As Integer = 0 To table.Rows.Count - 1
                 With table.Rows(i)
                     ' The True argument adds groups already ticked.
                     Groups(Parametergrouplist.Items.Add(.Item("description"), True)) = .Item("idscaleparametergroup")
