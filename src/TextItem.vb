@@ -105,6 +105,8 @@ Partial Public Class TextItem
 
     Public Sub New()
         _sf = New StringFormat
+        _Font = New Font("Verdana", 4, FontStyle.Regular, GraphicsUnit.Millimeter)
+        _pageIndicatorFormat = "0"
     End Sub
     ''' <summary>
     ''' Creates a new TextItem Object to be printed on the PrintableHeaderFooterArea.

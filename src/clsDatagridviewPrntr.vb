@@ -126,6 +126,70 @@ Public Class clsgridPrinter
         Next
     End Sub
 
+    ''' <summary>
+    ''' On the first page the pages are counted by laying them all out without drawing; then each
+    ''' page is drawn and ProgressChanged tells which page of how many is done.
+    ''' </summary>
+    Protected Overrides Sub OnPrintPage(e As PrintPageEventArgs)
+        MyBase.OnPrintPage(e)
+        ' The page is drawn in points, as Mono's printer graphics place text in points whatever
+        ' the PageUnit; the margins come in hundredths of an inch (1 = 0.72 points).
+        e.Graphics.PageUnit = GraphicsUnit.Point
+
+        If _initPrinter Then
+            _initPrinter = False
+            _marginBounds = New RectangleF(e.MarginBounds.X * 0.72F, e.MarginBounds.Y * 0.72F, e.MarginBounds.Width * 0.72F, e.MarginBounds.Height * 0.72F)
+            _OverallPages = 1
+            Do While LayoutPage(e.Graphics, False)
+                _OverallPages = _OverallPages + 1
+            Loop
+            _CurrentGridIndex = 0
+            For Each gridout As printableDataGridView In Grids
+                gridout.CurrentPrintRow = 0
+            Next
+        End If
+
+        e.HasMorePages = LayoutPage(e.Graphics, True)
+        RaiseEvent ProgressChanged(Me, New GridPrinterProgressChangedEventArgs(_CurrentPage * 100 \ _OverallPages, _CurrentPage, _OverallPages))
+        If e.HasMorePages Then
+            _CurrentPage = _CurrentPage + 1
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Lays out one page: the header at the top of the margins, the footer at their bottom, and
+    ''' between them (the data rectangle) the grids one below the other, GridDistance apart, from
+    ''' the current grid on. A grid that has not begun goes to the next page when its minimum block
+    ''' does not fit (or always, with SingleGridPerPage, unless it is the first on the page); a
+    ''' grid that does not fit continues on the next page. Returns True while rows are left.
+    ''' </summary>
+    Private Function LayoutPage(ByRef g As Graphics, ByVal draw As Boolean) As Boolean
+        Dim headerSize As SizeF = HeaderArea.getDrawingSize(g)
+        Dim footerSize As SizeF = FooterArea.getDrawingSize(g)
+        Dim grid As printableDataGridView
+
+        _DataRectangle = New RectangleF(_marginBounds.X, _marginBounds.Y + headerSize.Height, _marginBounds.Width, _marginBounds.Height - headerSize.Height - footerSize.Height)
+        If draw Then
+            HeaderArea.DrawItems(g, _marginBounds.Location, _CurrentPage, _marginBounds.Width)
+            FooterArea.DrawItems(g, New PointF(_marginBounds.X, _DataRectangle.Bottom), _CurrentPage, _marginBounds.Width)
+        End If
+
+        _CurrentGridHeight = 0
+        Do While _CurrentGridIndex < Grids.Count
+            grid = Grids(_CurrentGridIndex)
+            If _CurrentGridHeight > 0 AndAlso (SingleGridPerPage OrElse _CurrentGridHeight + grid.getMinimumPrintSize(g).Height > _DataRectangle.Height) Then
+                Return True
+            End If
+            grid.Position = New PointF(_DataRectangle.X, _DataRectangle.Y + _CurrentGridHeight)
+            _CurrentGridHeight = _CurrentGridHeight + grid.DrawContent(g, _DataRectangle.Height - _CurrentGridHeight, _CurrentPage, _DataRectangle.Width, draw) + GridDistance
+            If grid.CurrentPrintRow < grid.RowCount Then
+                Return True
+            End If
+            _CurrentGridIndex = _CurrentGridIndex + 1
+        Loop
+        Return False
+    End Function
+
 
 End Class
 

@@ -129,6 +129,8 @@ Public Class frmPrint
                         ' are read below.
                         Me.Controls.Add(Grids.Last)
 
+                        ' Without the empty row for new entries, which would print as a blank last row.
+                        Grids.Last.AllowUserToAddRows = False
                         Grids.Last.DataSource = table
 
                         ' Column numbers follow the SELECT order; changing the query means

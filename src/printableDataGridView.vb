@@ -14,6 +14,20 @@ Public Class printableDataGridView
         _printRows = New List(Of DataGridViewRow)
         _printColumns = New List(Of DataGridViewColumn)
         PrintRange = PrintRangeEnum.printAll
+        ' Fonts and heights follow the grid on the screen; the pens are the program's printer pens.
+        _DataFont = grid.Font
+        _ColumnHeaderFont = New Font(grid.Font, FontStyle.Bold)
+        _RowHeight = grid.RowTemplate.Height
+        _ColumnHeaderHeight = grid.ColumnHeadersHeight
+        _RowLinePen = PRINTER_HORIZONTAL_PEN
+        _ColumnLinePen = PRINTER_VERTICAL_PEN
+        _OuterFramePen = PRINTER_OUTER_FRAME_PEN
+        _ColumnHeaderFramePen = PRINTER_OUTER_FRAME_PEN
+        _ColumnHeaderBackColor = Brushes.LightGray
+        _AlternatingRowBackColor = Brushes.WhiteSmoke
+        _HeaderArea = New HeaderFooterLine
+        _FooterArea = New HeaderFooterLine
+        _MinimumPrintBlockSize = 3
     End Sub
 
     ''' <summary>
@@ -353,6 +367,80 @@ Public Class printableDataGridView
         DataRectangle.Height = DataRectangle.Height + (RowHeight + RowLinePen.Width) * MinimumPrintBlockSize
 
         Return DataRectangle
+    End Function
+    ''' <summary>
+    ''' Draws at Position, across areaWidth, the HeaderArea, the column headers, the rows from
+    ''' CurrentPrintRow on that fit into maxHeight (at least one) and the FooterArea, then moves
+    ''' CurrentPrintRow past them. The columns are stretched to areaWidth in the ratio of their
+    ''' widths. With draw False nothing is drawn, so the pages can be counted first.
+    ''' Returns the height used.
+    ''' </summary>
+    Public Function DrawContent(ByRef g As Graphics, ByVal maxHeight As Single, ByVal currentPage As Integer, ByVal areaWidth As Single, ByVal draw As Boolean) As Single
+        Dim headerSize As SizeF = HeaderArea.getDrawingSize(g)
+        Dim footerSize As SizeF = FooterArea.getDrawingSize(g)
+        Dim rowStep As Single = RowHeight + RowLinePen.Width
+        Dim count As Integer = Math.Max(1, Int((maxHeight - headerSize.Height - footerSize.Height - ColumnHeaderHeight) / rowStep))
+        count = Math.Min(count, RowCount - CurrentPrintRow)
+        Dim tableHeight As Single = ColumnHeaderHeight + count * rowStep
+
+        If draw Then
+            Dim top As Single = Position.Y + headerSize.Height
+            Dim rowHeaderWidth As Single = IIf(PrintRowHeaders, _orgGrid.RowHeadersWidth, 0)
+            Dim scale As Single = areaWidth / (GridWidht + rowHeaderWidth)
+            Dim sf As New StringFormat(StringFormatFlags.NoWrap)
+            sf.LineAlignment = StringAlignment.Center
+            sf.Trimming = StringTrimming.EllipsisCharacter
+            Dim x As Single
+            Dim y As Single
+
+            HeaderArea.DrawItems(g, Position, currentPage, areaWidth)
+
+            g.FillRectangle(ColumnHeaderBackColor, Position.X, top, areaWidth, ColumnHeaderHeight)
+            x = Position.X + rowHeaderWidth * scale
+            For Each curColumn As DataGridViewColumn In Columns
+                If curColumn.Visible Then
+                    g.DrawString(curColumn.HeaderText, ColumnHeaderFont, Brushes.Black, New RectangleF(x + 2, top, curColumn.Width * scale - 4, ColumnHeaderHeight), sf)
+                    x = x + curColumn.Width * scale
+                End If
+            Next
+
+            For r As Integer = CurrentPrintRow To CurrentPrintRow + count - 1
+                y = top + ColumnHeaderHeight + (r - CurrentPrintRow) * rowStep
+                If r Mod 2 = 1 Then
+                    g.FillRectangle(AlternatingRowBackColor, Position.X, y, areaWidth, RowHeight)
+                End If
+                If PrintRowHeaders Then
+                    g.DrawString(Convert.ToString(Rows(r).HeaderCell.FormattedValue), DataFont, Brushes.Black, New RectangleF(Position.X + 2, y, rowHeaderWidth * scale - 4, RowHeight), sf)
+                End If
+                x = Position.X + rowHeaderWidth * scale
+                For Each curColumn As DataGridViewColumn In Columns
+                    If curColumn.Visible Then
+                        g.DrawString(Convert.ToString(item(curColumn.Index, r).FormattedValue), DataFont, Brushes.Black, New RectangleF(x + 2, y, curColumn.Width * scale - 4, RowHeight), sf)
+                        x = x + curColumn.Width * scale
+                    End If
+                Next
+                g.DrawLine(RowLinePen, Position.X, y + RowHeight + RowLinePen.Width / 2, Position.X + areaWidth, y + RowHeight + RowLinePen.Width / 2)
+            Next
+
+            ' The lines between the columns, then the frames over them.
+            x = Position.X + rowHeaderWidth * scale
+            If PrintRowHeaders Then
+                g.DrawLine(ColumnLinePen, x, top, x, top + tableHeight)
+            End If
+            For Each curColumn As DataGridViewColumn In Columns
+                If curColumn.Visible Then
+                    x = x + curColumn.Width * scale
+                    g.DrawLine(ColumnLinePen, x, top, x, top + tableHeight)
+                End If
+            Next
+            g.DrawRectangle(ColumnHeaderFramePen, Position.X, top, areaWidth, ColumnHeaderHeight)
+            g.DrawRectangle(OuterFramePen, Position.X, top, areaWidth, tableHeight)
+
+            FooterArea.DrawItems(g, New PointF(Position.X, top + tableHeight), currentPage, areaWidth)
+        End If
+
+        CurrentPrintRow = CurrentPrintRow + count
+        Return headerSize.Height + tableHeight + footerSize.Height
     End Function
     ''' <summary>
     ''' Defines which lines will be drawn around the cell. To combine several modes use the Or-Operator like
