@@ -7,7 +7,7 @@ Public Class frmIPChange
     ''' Both ends use UDP port 8001; the local socket binds that port, so it must be free when the
     ''' form loads.
     ''' </summary>
-    Dim srg As New IPEndPoint(IPAddress.Broadcast, 8001), clnt As New IPEndPoint(IPAddress.Any, 8001)
+    Dim srg As New IPEndPoint(IPAddress.Parse(db.queryScalar("SELECT Value FROM Parameter WHERE idParameter = 10")), 8001), clnt As New IPEndPoint(IPAddress.Any, 8001)
     Dim ep As EndPoint
     Dim sck As Socket
 

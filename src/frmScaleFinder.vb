@@ -5,7 +5,7 @@ Imports System.Net
 Imports System.Net.Sockets
 
 Public Class frmScaleFinder
-    Dim srg As New IPEndPoint(System.Net.IPAddress.Broadcast, 8001)
+    Dim srg As New IPEndPoint(System.Net.IPAddress.Parse(db.queryScalar("SELECT Value FROM Parameter WHERE idParameter = 10")), 8001)
     Dim clnt As New IPEndPoint(System.Net.IPAddress.Any, 8001)
     Dim ep As EndPoint
     Dim sck As Socket
