@@ -144,11 +144,11 @@ Public Class frmScaleFinder
                 db1.insertData(sql)
             End If
         Next
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 #End Region
 
