@@ -7,8 +7,9 @@ Public Class frmAboutNew
     Dim autocount As Integer
     Dim reallyexit As Boolean = False
 
-    Private Sub frmAboutNew_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        ' Opacity caps at 1, so this target simply means fade fully in.
+    Private Sub frmAboutNew_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated, Me.VisibleChanged
+        ' Opacity caps at 1, so this target simply means fade fully in. Mono raises no Activated when
+        ' a form is shown, so becoming visible starts the fade-in as well.
         transparenz = 100
     End Sub
 
@@ -68,6 +69,8 @@ Public Class frmAboutNew
         text1.Text += vbCrLf
         text1.Text += "eMail : info@scalecorp.example" & vbCrLf
         text1.Text += "Home : www.scalecorp.example"
+        ' Load runs again each time the dialog is shown, so the links of the last showing go first.
+        text1.Links.Clear()
         ' Link offsets count characters in the text built above, so any change to that text must
         ' move them.
         text1.Links.Add(141, 22, "mailto:info@scalecorp.example")

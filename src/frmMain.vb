@@ -149,7 +149,7 @@ Public Class frmMain
             ' file. Open child windows are closed because they belong to the previous file.
             If SaveFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 db_Filename = SaveFileDialog1.FileName
-                Dim old_db As String = Application.StartupPath & "\scaleadmin.odb"
+                Dim old_db As String = Application.StartupPath & "\ScaleAdmin.odb"
                 My.Computer.FileSystem.CopyFile(old_db, db_Filename, True)
                 Connect_Database(db1)
                 For Each ChildForm As Form In Me.MdiChildren
@@ -290,6 +290,7 @@ Public Class frmMain
         db.insertData("UPDATE parameter SET value = " & CInt(e.ClickedItem.Tag) & " WHERE idParameter = 3")
         idLanguage = e.ClickedItem.Tag
         translate_form(Me)
+        UpdateLAST5()
         FILL_TREEVIEW()
     End Sub
 
@@ -552,7 +553,6 @@ Public Class frmMain
             Exit Sub
         End Try
 
-        Me.Text = "Scale Administrator.NET - [" & fn & "]"
         ' Parameter 9 holds the file format version. The opened file's value (db1) is compared
         ' with the template database's value (db). NullToZero treats a missing value as version 0.
         sql = "SELECT value FROM parameter WHERE idparameter = 9"
@@ -569,7 +569,7 @@ Public Class frmMain
                 Connect_Database(db2)
                 db_Filename = fn
 
-                Dim old_db1 As String = Application.StartupPath & "\scaleadmin.odb"
+                Dim old_db1 As String = Application.StartupPath & "\ScaleAdmin.odb"
                 ' The file is replaced by a fresh copy of the template. Scale rows and scaleData
                 ' rows are then copied back from the backup with their original ids, so the links
                 ' between them still match.
@@ -607,9 +607,11 @@ Public Class frmMain
                 db2.disconnect()
             Else
                 db_Filename = old_db
+                Connect_Database(db1)
                 Exit Sub
             End If
         End If
+        Me.Text = "Scale Administrator.NET - [" & fn & "]"
         ' Child windows belong to the previous file, so they are closed before the tree is rebuilt
         ' and this file's saved windows are reopened.
         Dim form As Form
