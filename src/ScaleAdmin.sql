@@ -92,6 +92,19 @@ INSERT INTO text (idLanguage, textnumber, Text) VALUES
 (2, 36, 'Justierung'),
 (2, 37, 'Scale Administrator.NET läuft bereits.');
 
+-- German captions of the main window. translate_form stores each caption missing in the current
+-- language as it stands, so without these rows German would keep the English captions.
+INSERT INTO text (idLanguage, FormName, ControlName, Text) VALUES
+(2, 'FRMMAIN', 'FILEMENU', 'Datei'), (2, 'FRMMAIN', 'NEWTOOLSTRIPMENUITEM', '&Neu'), (2, 'FRMMAIN', 'OPENTOOLSTRIPMENUITEM', 'Ö&ffnen'),
+(2, 'FRMMAIN', 'SAVETOOLSTRIPMENUITEM', '&Speichern unter'), (2, 'FRMMAIN', 'PRINTTOOLSTRIPMENUITEM', '&Drucken'), (2, 'FRMMAIN', 'PRINTPREVIEWTOOLSTRIPMENUITEM', 'Druck&vorschau'),
+(2, 'FRMMAIN', 'PRINTSETUPTOOLSTRIPMENUITEM', 'Druckereinrichtung'), (2, 'FRMMAIN', 'EXITTOOLSTRIPMENUITEM', '&Beenden'), (2, 'FRMMAIN', 'TOOLSMENU', '&Optionen'),
+(2, 'FRMMAIN', 'LANGUAGETOOLSTRIPMENUITEM', '&Sprache'), (2, 'FRMMAIN', 'WINDOWSMENU', '&Fenster'), (2, 'FRMMAIN', 'CASCADETOOLSTRIPMENUITEM', 'Überlappend'),
+(2, 'FRMMAIN', 'TILEVERTICALTOOLSTRIPMENUITEM', 'Vertikal'), (2, 'FRMMAIN', 'TILEHORIZONTALTOOLSTRIPMENUITEM', 'Horizontal'), (2, 'FRMMAIN', 'CLOSEALLTOOLSTRIPMENUITEM', 'Alle schließen'),
+(2, 'FRMMAIN', 'HELPMENU', '&Hilfe'), (2, 'FRMMAIN', 'ABOUTTOOLSTRIPMENUITEM', 'Info'), (2, 'FRMMAIN', 'DOCUTOOLSTRIPMENUITEM', 'Handbuch'),
+(2, 'FRMMAIN', 'NEWTOOLSTRIPBUTTON', 'Neue Datei'), (2, 'FRMMAIN', 'OPENTOOLSTRIPBUTTON', 'Datei öffnen'), (2, 'FRMMAIN', 'SAVETOOLSTRIPBUTTON', 'Speichern unter'),
+(2, 'FRMMAIN', 'PRINTTOOLSTRIPBUTTON', 'Drucken'), (2, 'FRMMAIN', 'PRINTPREVIEWTOOLSTRIPBUTTON', 'Druckvorschau'), (2, 'FRMMAIN', 'BTNFINDSCALE', 'Waagen suchen'),
+(2, 'FRMMAIN', 'BTNDOWNLOAD', 'Download von der Waage'), (2, 'FRMMAIN', 'BTNCOMPARE', 'Vergleich Online/Offline'), (2, 'FRMMAIN', 'BTNUPLOAD', 'Upload zur Waage');
+
 -- The identifier is the prefix of the type string a scale reports. op_type 1 to 5 opens the key
 -- panel SE, Z1, Z2, Z3 or Z4; canadjust 6 or 2 adds the six- or two-point adjustment.
 INSERT INTO scaletype VALUES (1, 'SE', 1, 6), (2, 'Z1', 2, 2), (3, 'Z2', 3, 6), (4, 'Z3', 4, 2), (5, 'Z4', 5, 6);
