@@ -69,7 +69,7 @@ Public Class frmUpDownLoad
         data = db1.queryDatatable(qu, "")
         If data.Rows.Count > 0 Then
             ReDim Groups(data.Rows.Count)
-            For i = 1 To (data.Rows.Count - 1)
+            For i = 0 To (data.Rows.Count - 1)
                 With data.Rows(i)
                     Groups(Parametergrouplist.Items.Add(.Item("description"), False)) = .Item("idscaleparametergroup")
                 End With
