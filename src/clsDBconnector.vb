@@ -336,6 +336,28 @@ Public Class clsDBconnector
 
     End Function
 
+    ''' <summary>
+    ''' Runs one statement whose values are passed as parameters: values(0) is @p0, values(1) is
+    ''' @p1 and so on. Returns the rows it yields, an empty table for UPDATE and the like.
+    ''' </summary>
+    Public Function queryParameters(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
+        'SQLite only
+        If Me.connectionType = DBConnectionType.SQLite Then
+            If _connSQLite.State <> ConnectionState.Open Then Me.reconnect()
+            Dim cmd As New SQLiteCommand(sql, _connSQLite)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Dim table As New DataTable
+            Using reader As IDataReader = cmd.ExecuteReader
+                table.Load(reader)
+            End Using
+            Return table
+        Else
+            Throw New NotSupportedException("Only SQLite connections supported")
+        End If
+    End Function
+
     Public Sub queryDataGridView(ByVal sql As String, ByRef grid As DataGridView)
         'Provides data from the MySQL Server
         grid.DataSource = Me.queryDatatable(sql)
