@@ -507,6 +507,8 @@ Public Class frmMain
                     ' The IP change node is added for every scale that has a scaletype row.
                     subitem = item.Nodes.Add(texte(16))
                     subitem.Tag = dt.Rows(i).Item("idscale") & ";" & 996 & ";" & dt2.Rows(0).Item("ipaddress")
+                    item.Nodes.Add(texte(27)).Tag = dt.Rows(i).Item("idscale") & ";" & 998 & ";" & dt2.Rows(0).Item("ipaddress")
+                    item.Nodes.Add(texte(26)).Tag = dt.Rows(i).Item("idscale") & ";" & 999 & ";" & dt2.Rows(0).Item("ipaddress")
                 End If
             Next
         End If
