@@ -193,7 +193,9 @@ Public Class clsDataManager
         Try
             Dim afiles() As FTPFile = ftp.GetFileInfos ' retrieve all files in folder
             Dim overallBytes As Int64               ' total directory size
-
+            For Each file In afiles
+                If file.Dir = False Then overallBytes += file.Size
+            Next
             eArgs.overallSize = overallBytes
             For Each file In afiles
 
@@ -235,6 +237,9 @@ Public Class clsDataManager
 
         ftp.ServerDirectory = Remote_DIR ' our working directory
 
+        For Each fi As String In Directory.GetFiles(source)
+            eArgs.overallSize += New FileInfo(fi).Length
+        Next
         For Each fi As String In Directory.GetFiles(source)
             Dim currFileInfo As New FileInfo(fi)
             eArgs.fileSize = currFileInfo.Length
@@ -293,7 +298,8 @@ Public Class clsDataManager
 
         Try
 
-            eArgs.overallSize = 500
+            ' The size comes from the listing of the server root; a name not listed there gives 0.
+            eArgs.overallSize = ftp.GetFileInfos.Where(Function(f) f.Name = fi).Sum(Function(f) f.Size)
             eArgs.fileSize = eArgs.overallSize
             Dim destination As String = Path.Combine(Local_DIR, fi)
             ftp.DownloadFile(destination, fi)
@@ -334,7 +340,7 @@ Public Class clsDataManager
         ' abort the transfer.
         Try
 
-            eArgs.status = ftpStatusArgs.ftpStatus.ftp_downloading
+            ' The status stays as ftp_Downloading or ftp_Uploading set it.
             ' Assigned, not added: the code treats ByteCount as the running count for the current
             ' file.
             eArgs.partBytesTransferred = e.ByteCount
@@ -375,7 +381,7 @@ Public Class clsDataManager
         System.Windows.Forms.Application.DoEvents()
     End Sub
     Private Sub ftp_Uploading(sender As Object, e As FTPFileTransferEventArgs) Handles ftp.Uploading
-        eArgs.status = ftpStatusArgs.ftpStatus.ftp_downloading
+        eArgs.status = ftpStatusArgs.ftpStatus.ftp_uploading
         eArgs.fileName = e.RemoteFile
         RaiseEvent statusChanged(Me, eArgs)
         Try
