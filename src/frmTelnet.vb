@@ -95,7 +95,7 @@ Public Class frmTelnet
                     ElseIf isdelete = True And TEMP(0) = 32 Then
                         isdelete = True
                         Exit Sub
-                    ElseIf TEMP(0) <> 10 And TEMP(0) <> 241 Then
+                    ElseIf TEMP(0) <> 13 And TEMP(0) <> 241 Then
                         Dim x As String = System.Text.Encoding.UTF7.GetString(TEMP)
                         RTB.AppendText(x)
                     End If
