@@ -222,6 +222,7 @@ Public Class frmZ2OP
             ' Cleared only after the send. Otherwise the same press would be sent again on every
             ' tick.
             kbuf(0) = 0
+            If abuf Is Nothing Then Exit Sub
             ' Reads 32 bytes, so the reply must hold at least 32 elements. Each byte becomes one
             ' character through Chr.
             For i As Int16 = 0 To 31
