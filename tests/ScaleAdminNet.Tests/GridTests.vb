@@ -10,12 +10,7 @@ Public Class GridTests
     End Function
 
     Private Function Open(ByVal tag As String) As frmGrid
-        Dim main As Form = Global.ScaleAdmin.Net.My.MyProject.Forms.frmMain
-        If Not main.Visible Then
-            ' An MDI child is made only once its parent shows. No recent file is opened at its start.
-            db.insertData("UPDATE Parameter SET Value = '' WHERE idParameter = 4")
-            main.Show()
-        End If
+        Dim main As frmMain = ShowMain()
         Dim f As New frmGrid
         f.MdiParent = main
         f.Text = "NAME [1]"

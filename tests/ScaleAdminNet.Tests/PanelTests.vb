@@ -6,12 +6,7 @@ Friend Module TreeWindows
     Function ShowTree(ByVal idscaletype As Integer, ByVal ip As String, Optional ByVal online As Boolean = True) As frmMain
         idLanguage = 1
         NewWorkingFile()
-        Dim main As frmMain = Global.ScaleAdmin.Net.My.MyProject.Forms.frmMain
-        If Not main.Visible Then
-            ' An MDI child is made only once its parent shows. No recent file is opened at its start.
-            db.insertData("UPDATE Parameter SET Value = '' WHERE idParameter = 4")
-            main.Show()
-        End If
+        Dim main As frmMain = ShowMain()
         db1.insertData("INSERT INTO scale (idscaletype, description, number, serialno, ipaddress, netMask, Gateway) VALUES(" & idscaletype & ", 'TEST', 1, '1', '" & ip & "', '255.255.255.0', '10.77.0.1')")
         main.FILL_TREEVIEW()
         If online Then Assert.True(WaitFor(Function() main.mws(1).ONLINE))

@@ -36,6 +36,16 @@ Public Module TestFile
         Return True
     End Function
 
+    ''' <summary>Shows frmMain's default instance once, without a recent file, so MDI children can be made.</summary>
+    Public Function ShowMain() As frmMain
+        Dim main As frmMain = Global.ScaleAdmin.Net.My.MyProject.Forms.frmMain
+        If Not main.Visible Then
+            db.insertData("UPDATE Parameter SET Value = '' WHERE idParameter = 4")
+            main.Show()
+        End If
+        Return main
+    End Function
+
     Private Function Succeeds(ByVal done As Func(Of Boolean)) As Boolean
         Try
             Return done()
