@@ -44,38 +44,33 @@ Module mdlMain
             idLanguage = dts.Rows(0)("Value")
         End If
 
-        query = "SELECT * FROM text WHERE textnumber > 0 AND idLanguage = " & idLanguage & " ORDER BY textnumber"
-        dts = db.queryDatatable(query, "")
-        If dts.Rows.Count > 0 Then
-            For i As Integer = 0 To dts.Rows.Count - 1
-                ' The index is the row position plus one, so texte(0) stays empty and texte(n)
-                ' matches textnumber n only while the numbers run 1, 2, 3 without gaps.
-                ReDim Preserve texte(i + 1)
-                texte(i + 1) = dts.Rows(i)("Text")
-            Next
-        End If
+        Call Load_Texte()
 
         Dim ps() As System.Diagnostics.Process
         Dim p As System.Diagnostics.Process
         ps = System.Diagnostics.Process.GetProcesses()
         For Each p In ps
             ' Only processes in the same session count, so other logged-on users can each run
-            ' their own copy.
-            If p.ProcessName.ToLower = "scaleadmin.net" And p.SessionId = Process.GetCurrentProcess.SessionId Then
-                If Not p.Id = Process.GetCurrentProcess().Id Then
-                    ' This message comes from texte, so the single-copy check has to run after the
-                    ' texts are loaded.
-                    MsgBox(texte(37))
-                    Try
-                        ' If activation fails, the error is ignored and this copy still exits.
-                        AppActivate(p.Id)
+            ' their own copy. A process that has ended since GetProcesses is skipped.
+            Try
+                If p.ProcessName.ToLower = "scaleadmin.net" And p.SessionId = Process.GetCurrentProcess.SessionId Then
+                    If Not p.Id = Process.GetCurrentProcess().Id Then
+                        ' This message comes from texte, so the single-copy check has to run after the
+                        ' texts are loaded.
+                        MsgBox(texte(37))
+                        Try
+                            ' If activation fails, the error is ignored and this copy still exits.
+                            AppActivate(p.Id)
 
-                    Catch
+                        Catch
 
-                    End Try
-                    Exit Sub
+                        End Try
+                        Exit Sub
+                    End If
                 End If
-            End If
+            Catch
+
+            End Try
         Next
 
         ' Parameter 1 set to "1" turns Telbevel on, which skips the splash screen.
@@ -91,6 +86,22 @@ Module mdlMain
 
     End Sub
 
+
+    ''' <summary>
+    ''' Fills texte() with the texts of idLanguage. Sub Main and the language switch call it.
+    ''' </summary>
+    Public Sub Load_Texte()
+        Dim query As String = "SELECT * FROM text WHERE textnumber > 0 AND idLanguage = " & idLanguage & " ORDER BY textnumber"
+        Dim dts As DataTable = db.queryDatatable(query, "")
+        If dts.Rows.Count > 0 Then
+            For i As Integer = 0 To dts.Rows.Count - 1
+                ' The index is the row position plus one, so texte(0) stays empty and texte(n)
+                ' matches textnumber n only while the numbers run 1, 2, 3 without gaps.
+                ReDim Preserve texte(i + 1)
+                texte(i + 1) = dts.Rows(i)("Text")
+            Next
+        End If
+    End Sub
 
     ''' <summary>
     ''' Unknown type ids give a length of 0.
