@@ -105,6 +105,11 @@ INSERT INTO text (idLanguage, FormName, ControlName, Text) VALUES
 (2, 'FRMMAIN', 'PRINTTOOLSTRIPBUTTON', 'Drucken'), (2, 'FRMMAIN', 'PRINTPREVIEWTOOLSTRIPBUTTON', 'Druckvorschau'), (2, 'FRMMAIN', 'BTNFINDSCALE', 'Waagen suchen'),
 (2, 'FRMMAIN', 'BTNDOWNLOAD', 'Download von der Waage'), (2, 'FRMMAIN', 'BTNCOMPARE', 'Vergleich Online/Offline'), (2, 'FRMMAIN', 'BTNUPLOAD', 'Upload zur Waage');
 
+-- German column captions of the parameter group window; GetSetColumn looks them up by column name.
+INSERT INTO text (idLanguage, FormName, ControlName, ColumnName, Text) VALUES
+(2, 'FRMGRID', 'GRID', 'Parameter', 'Parameter'), (2, 'FRMGRID', 'GRID', 'Value', 'Wert'),
+(2, 'FRMGRID', 'GRID', 'Unit', 'Einheit'), (2, 'FRMGRID', 'GRID', 'DefaultValue', 'Standard');
+
 -- The identifier is the prefix of the type string a scale reports. op_type 1 to 5 opens the key
 -- panel SE, Z1, Z2, Z3 or Z4; canadjust 6 or 2 adds the six- or two-point adjustment.
 INSERT INTO scaletype VALUES (1, 'SE', 1, 6), (2, 'Z1', 2, 2), (3, 'Z2', 3, 6), (4, 'Z3', 4, 2), (5, 'Z4', 5, 6);

@@ -74,7 +74,7 @@ Partial Class frmAboutNew
         Me.text1.Size = New System.Drawing.Size(438, 270)
         Me.text1.TabIndex = 4
         Me.text1.Text = " "
-        Me.text1.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.text1.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'frmAboutNew
         '

@@ -73,8 +73,8 @@ Public Class frmAboutNew
         text1.Links.Clear()
         ' Link offsets count characters in the text built above, so any change to that text must
         ' move them.
-        text1.Links.Add(141, 22, "mailto:info@scalecorp.example")
-        text1.Links.Add(172, 21, "http://www.scalecorp.example")
+        text1.Links.Add(140, 22, "mailto:info@scalecorp.example")
+        text1.Links.Add(171, 21, "http://www.scalecorp.example")
 
     End Sub
 

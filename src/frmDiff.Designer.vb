@@ -45,6 +45,7 @@ Partial Class frmDiff
         Me.ClientSize = New System.Drawing.Size(584, 311)
         Me.Controls.Add(Me.Grid)
         Me.Name = "frmDiff"
+        Me.Tag = "0;0"
         Me.Text = "frmDiff"
         CType(Me.Grid, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)

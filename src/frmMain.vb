@@ -187,6 +187,9 @@ Public Class frmMain
                 db_Filename = SaveFileDialog1.FileName
                 My.Computer.FileSystem.CopyFile(old_db, db_Filename, True)
                 Connect_Database(db1)
+                Me.Text = "Scale Administrator.NET - [" & db_Filename & "]"
+                Call Reorder_Last5(db_Filename)
+                Call UpdateLAST5()
             Else
                 MsgBox(texte(2), MsgBoxStyle.Critical)
             End If
@@ -238,9 +241,9 @@ Public Class frmMain
 #Region "Menupunkt ""HELP"""
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         If Telbevel Then
-            frmAboutTelbevel.ShowDialog()
+            frmAboutTelbevel.ShowDialog(Me)
         Else
-            frmAboutNew.ShowDialog()
+            frmAboutNew.ShowDialog(Me)
         End If
     End Sub
     Private Sub DocuToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DocuToolStripMenuItem.Click
@@ -289,6 +292,7 @@ Public Class frmMain
         ' read in the current language.
         db.insertData("UPDATE parameter SET value = " & CInt(e.ClickedItem.Tag) & " WHERE idParameter = 3")
         idLanguage = e.ClickedItem.Tag
+        Call Load_Texte()
         translate_form(Me)
         UpdateLAST5()
         FILL_TREEVIEW()
@@ -426,6 +430,8 @@ Public Class frmMain
 
     Private Sub saveLastWindows()
         Dim sql As String
+        ' Rows left by an earlier leave that did not switch the file are replaced, not added to.
+        If db1 IsNot Nothing Then db1.insertData("DELETE FROM openWindows")
         For Each form As Form In MdiChildren
             With form
                 ' Positions, sizes and the WindowState enum are written as plain integers. Tag and

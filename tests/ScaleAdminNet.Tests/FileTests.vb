@@ -28,8 +28,8 @@ Public Class FileTests
 
     <Fact>
     Public Sub RecentItem_OpensTheFileWithItsTreeAndLastWindows()
-        Dim other As String = FileWithScale("")
         Dim fn As String = FileWithScale("1;2")
+        Dim other As String = FileWithScale("")
         ClearRecent()
         LAST_OPEN(0) = fn
         Try
@@ -97,8 +97,10 @@ Public Class FileTests
             Assert.Equal("2", db.queryScalar("SELECT Value FROM Parameter WHERE idParameter = 3"))
             Assert.Equal("Datei", Main.FileMenu.Text)
             Assert.Equal("Wägen", Main.TreeView.Nodes(0).Nodes(0).Text)
+            Assert.Equal("Justierung", Main.TreeView.Nodes(0).Nodes(3).Text)
             switchTo(1)
             Assert.Equal("File", Main.FileMenu.Text)
+            Assert.Equal("Adjustment", Main.TreeView.Nodes(0).Nodes(3).Text)
             Assert.Equal(fn, Main.FileMenu1.Text)
         Finally
             switchTo(1)
@@ -107,14 +109,64 @@ Public Class FileTests
     End Sub
 
     <Fact>
+    Public Sub SaveAs_MakesTheCopyTheWorkingAndFirstRecentFile()
+        FileWithScale("")
+        ClearRecent()
+        Dim copy As String = Path.Combine(Path.GetTempPath(), "scaleadmin-test-" & Guid.NewGuid.ToString("N") & ".sdb")
+        Dim t As New Timer With {.Interval = 1500}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               ' Mono's file dialog: the file name box has the focus.
+                               Dim dialog As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                               dialog.ActiveControl.Text = copy
+                               dialog.AcceptButton.PerformClick()
+                           End Sub
+        t.Start()
+        Try
+            Main.SaveToolStripMenuItem.PerformClick()
+            Assert.Equal(copy, db_Filename)
+            Assert.Equal("Scale Administrator.NET - [" & copy & "]", Main.Text)
+            Assert.Equal(copy, Main.FileMenu1.Text)
+        Finally
+            t.Dispose()
+            ClearRecent()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LeavingAFile_StoresEachWindowOnceAndNoDifferenceWindow()
+        Dim fn As String = FileWithScale("1;2")
+        Dim other As String = FileWithScale("")
+        Dim open = Sub(name As String)
+                       GetType(frmMain).GetMethod("OpenFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {GetType(String)}, Nothing).Invoke(Main, {name})
+                       Pump()
+                   End Sub
+        Try
+            open(fn)
+            Dim diff As New frmDiff With {.MdiParent = Main}
+            diff.Show()
+            ' A recent file that has gone away leaves the windows open on fn.
+            open(fn & ".missing")
+            open(other)
+            open(fn)
+            Assert.Equal("1;2", Main.MdiChildren.Single().Tag)
+            Assert.Equal(0L, db1.queryScalar("SELECT COUNT(*) FROM openWindows"))
+        Finally
+            Main.CloseAllToolStripMenuItem.PerformClick()
+            ClearRecent()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub About_ShowsTheBoxEachTime()
         Dim About = Function() Global.ScaleAdmin.Net.My.MyProject.Forms.frmAboutNew
         For i As Integer = 1 To 2
-            Dim seen As Boolean = False
+            Dim seen As Boolean = False, links As String = ""
             Dim t As New Timer With {.Interval = 800}
             AddHandler t.Tick, Sub()
                                    t.Stop()
                                    seen = About().Visible AndAlso About().Opacity > 0
+                                   links = String.Join(" ", From l As LinkLabel.Link In About().text1.Links Select About().text1.Text.Substring(l.Start, l.Length))
                                    About().Close()
                                End Sub
             t.Start()
@@ -122,6 +174,7 @@ Public Class FileTests
             Main.AboutToolStripMenuItem.PerformClick()
             t.Dispose()
             Assert.True(seen)
+            Assert.Equal("info@scalecorp.example www.scalecorp.example", links)
         Next
     End Sub
 End Class

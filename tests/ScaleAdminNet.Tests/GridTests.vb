@@ -67,8 +67,6 @@ Public Class GridTests
     Public Sub Grid_ShowsNamesAndCaptionsInTheCurrentLanguage()
         NewWorkingFile()
         Dim idscale As Integer = AddScale(1, 1)
-        db.insertData("DELETE FROM text WHERE FormName = 'FRMGRID' AND ColumnName = 'Value' AND idLanguage = 2")
-        db.insertData("INSERT INTO text (idLanguage, FormName, ControlName, ColumnName, Text) VALUES (2, 'FRMGRID', 'GRID', 'Value', 'Wert')")
         idLanguage = 2
         Try
             Dim f As frmGrid = Open(idscale & ";2")

@@ -11,11 +11,7 @@ Public Module TestFile
     Public Function NewWorkingFile() As String
         db_Filename = Template
         Connect_Database(db)
-        Dim dts As DataTable = db.queryDatatable("SELECT Text FROM text WHERE textnumber > 0 AND idLanguage = " & idLanguage & " ORDER BY textnumber", "")
-        ReDim texte(dts.Rows.Count)
-        For i As Integer = 0 To dts.Rows.Count - 1
-            texte(i + 1) = dts.Rows(i)("Text")
-        Next
+        Load_Texte()
         db_Filename = Path.Combine(Path.GetTempPath(), "scaleadmin-test-" & Guid.NewGuid.ToString("N") & ".sdb")
         File.Copy(Template, db_Filename)
         Connect_Database(db1)
