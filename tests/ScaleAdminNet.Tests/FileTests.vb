@@ -16,6 +16,12 @@ Public Class FileTests
         WaitFor(Function() False, 1)
     End Sub
 
+    ''' <summary>Runs frmMain's OpenFile(String), as a recent item or the Open dialog does.</summary>
+    Private Sub OpenFile(ByVal fn As String)
+        GetType(frmMain).GetMethod("OpenFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {GetType(String)}, Nothing).Invoke(Main, {fn})
+        Pump()
+    End Sub
+
     Private Function FileWithScale(ByVal windowTag As String) As String
         ' Windows left by other tests would be stored into the next file opened.
         Main.CloseAllToolStripMenuItem.PerformClick()
@@ -82,9 +88,7 @@ Public Class FileTests
         db.insertData("INSERT INTO text (idLanguage, FormName, ControlName, Text) VALUES (2, 'FRMMAIN', 'FILEMENU', 'Datei')")
         idLanguage = 1
         translate_form(Main)
-        Dim open = GetType(frmMain).GetMethod("OpenFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {GetType(String)}, Nothing)
-        open.Invoke(Main, {fn})
-        Pump()
+        OpenFile(fn)
         Dim switchTo = Sub(id As Integer)
                            Dim item As New ToolStripMenuItem With {.Tag = id}
                            Main.LanguageToolStripMenuItem.DropDownItems.Add(item)
@@ -137,18 +141,14 @@ Public Class FileTests
     Public Sub LeavingAFile_StoresEachWindowOnceAndNoDifferenceWindow()
         Dim fn As String = FileWithScale("1;2")
         Dim other As String = FileWithScale("")
-        Dim open = Sub(name As String)
-                       GetType(frmMain).GetMethod("OpenFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {GetType(String)}, Nothing).Invoke(Main, {name})
-                       Pump()
-                   End Sub
         Try
-            open(fn)
+            OpenFile(fn)
             Dim diff As New frmDiff With {.MdiParent = Main}
             diff.Show()
             ' A recent file that has gone away leaves the windows open on fn.
-            open(fn & ".missing")
-            open(other)
-            open(fn)
+            OpenFile(fn & ".missing")
+            OpenFile(other)
+            OpenFile(fn)
             Assert.Equal("1;2", Main.MdiChildren.Single().Tag)
             Assert.Equal(0L, db1.queryScalar("SELECT COUNT(*) FROM openWindows"))
         Finally
