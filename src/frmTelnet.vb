@@ -8,17 +8,20 @@ Public Class frmTelnet
     Dim NextIScommand As Boolean
     Dim isdelete As Boolean
     Dim IP As String
+    Dim connecting As System.Threading.Tasks.Task
 
     Private WithEvents tmrpoll As System.Windows.Forms.Timer
     Private WithEvents tim As System.Timers.Timer
 
     ''' <summary>
-    ''' Stops the timer first so a tick cannot reconnect while the connection closes.
+    ''' Stops the timer first so a tick cannot reconnect or read while the connection closes. A
+    ''' window closed by its load handler has no timer or client, and one that never connected has no
+    ''' stream.
     ''' </summary>
     Private Sub frmTelnet_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        tmrpoll.Enabled = False
-        TELclient.Close()
-        TELstream.Close()
+        If tmrpoll IsNot Nothing Then tmrpoll.Enabled = False
+        TELclient?.Close()
+        TELstream?.Close()
     End Sub
 
     ''' <summary>
@@ -47,9 +50,13 @@ Public Class frmTelnet
         If info(2) <> "" Then
             IP = info(2)
             TELclient = New System.Net.Sockets.TcpClient
-            TELclient.Connect(IP, 23)
-            TELstream = TELclient.GetStream
-            TELstream.ReadTimeout = 1
+            ' A host that does not answer leaves the client unconnected; the timer connects later.
+            Try
+                TELclient.Connect(IP, 23)
+                TELstream = TELclient.GetStream
+                TELstream.ReadTimeout = 1
+            Catch ex As Exception
+            End Try
             status = TELclient.Client.Connected
             tmrpoll = New System.Windows.Forms.Timer()
             tmrpoll.Interval = 1
@@ -66,18 +73,25 @@ Public Class frmTelnet
             Application.DoEvents()
             If TELstream.DataAvailable = True And TELclient.Connected = True Then
                 TEMP(0) = TELstream.ReadByte
-                ' 255 starts a telnet command; the byte after it is consumed and never shown.
+                ' 255 starts a telnet command; the byte after it, and the option byte after a
+                ' negotiation command (251 to 254), are consumed and never shown.
                 If TEMP(0) = 255 Then NextIScommand = True
                 If NextIScommand = True Then
                     If TEMP(0) <> 255 Then
                         NextIScommand = False
                         Select Case TEMP(0)
-                            ' Answers Are You There (246) with No Operation (241).
+                            ' Answers Are You There (246) with No Operation (255 241).
                             Case 246
-                                TEMP(0) = 241
-                                TELstream.Write(TEMP, 0, 1)
+                                TELstream.Write(New Byte() {255, 241}, 0, 2)
                             Case 247
                             Case 248
+                            ' The server may echo (1) and suppress go-ahead (3): WILL (251) of these
+                            ' gets DO (253), of any other option DONT (254); DO (253) gets WONT (252).
+                            ' WONT and DONT need no answer.
+                            Case 251 To 254
+                                Dim opt As Byte = TELstream.ReadByte
+                                If TEMP(0) = 251 Then TELstream.Write(New Byte() {255, If(opt = 1 Or opt = 3, 253, 254), opt}, 0, 3)
+                                If TEMP(0) = 253 Then TELstream.Write(New Byte() {255, 252, opt}, 0, 3)
                         End Select
                         Exit Sub
                     End If
@@ -96,7 +110,8 @@ Public Class frmTelnet
                         isdelete = True
                         Exit Sub
                     ElseIf TEMP(0) <> 13 And TEMP(0) <> 241 Then
-                        Dim x As String = System.Text.Encoding.UTF7.GetString(TEMP)
+                        ' One byte is one character, as the keys go out through Asc.
+                        Dim x As String = Chr(TEMP(0))
                         RTB.AppendText(x)
                     End If
                 End If
@@ -108,17 +123,20 @@ Public Class frmTelnet
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrpoll.Tick
-        ' A dropped link is replaced on each tick until a connect succeeds; failures are ignored.
+        ' A dropped link is replaced until a connect succeeds; failures are ignored. The connect
+        ' runs in the background and ticks wait for it, so the window stays responsive.
         If TELclient.Connected = False Then
             Try
+                If connecting IsNot Nothing AndAlso Not connecting.IsCompleted Then Exit Sub
                 TELclient.Close()
                 TELclient = New System.Net.Sockets.TcpClient
-                TELclient.Connect(IP, 23)
-                TELstream = TELclient.GetStream
+                connecting = TELclient.ConnectAsync(IP, 23)
             Catch ex As Exception
             End Try
         Else
-            While TELstream.DataAvailable = True
+            TELstream = TELclient.GetStream
+            ' A close while DO_TELNET pumps messages stops the timer, and the loop with it.
+            While tmrpoll.Enabled AndAlso TELstream.DataAvailable = True
                 DO_TELNET()
             End While
         End If

@@ -30,6 +30,95 @@ Public Class TelnetFtpTests
         End Try
     End Sub
 
+    ''' <summary>A console on 127.0.0.1 port 23 for what the stand-in's console does not send.</summary>
+    Private Shared Function Listen() As System.Net.Sockets.TcpListener
+        Dim l As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 23)
+        l.Server.SetSocketOption(System.Net.Sockets.SocketOptionLevel.Socket, System.Net.Sockets.SocketOptionName.ReuseAddress, True)
+        l.Start()
+        Return l
+    End Function
+
+    <Fact>
+    Public Sub Telnet_AnswersOptionsAndShowsPlusAndUmlaut()
+        Dim l As System.Net.Sockets.TcpListener = Listen()
+        Dim f As New frmTelnet With {.Tag = "1;999;127.0.0.1"}
+        Try
+            f.Show()
+            Dim st As System.Net.Sockets.NetworkStream = l.AcceptTcpClient().GetStream()
+            ' DO terminal type, WILL echo, then "A+B" and a Latin-1 umlaut.
+            st.Write(New Byte() {255, 253, 24, 255, 251, 1, 65, 43, 66, 228}, 0, 10)
+            Assert.True(WaitFor(Function() f.RTB.Text = "A+B" & ChrW(228), 5), f.RTB.Text)
+            Dim answer(5) As Byte
+            st.ReadTimeout = 2000
+            For i As Integer = 0 To 5
+                answer(i) = st.ReadByte()
+            Next
+            Assert.Equal(New Byte() {255, 252, 24, 255, 253, 1}, answer)
+        Finally
+            f.Close()
+            l.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Telnet_ClosesWhileDataArrives()
+        Dim l As System.Net.Sockets.TcpListener = Listen()
+        Dim f As New frmTelnet With {.Tag = "1;999;127.0.0.1"}
+        Dim closer As New Timer With {.Interval = 300}
+        AddHandler closer.Tick, Sub()
+                                    closer.Stop()
+                                    f.Close()
+                                End Sub
+        Try
+            f.Show()
+            l.AcceptTcpClient().GetStream().Write(System.Text.Encoding.ASCII.GetBytes(New String("x"c, 20000)), 0, 20000)
+            closer.Start()
+            Assert.True(WaitFor(Function() f.IsDisposed, 5))
+        Finally
+            l.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Telnet_WithoutAddressCloses()
+        Dim f As New frmTelnet With {.Tag = "1;999;"}
+        f.Show()
+        Assert.True(WaitFor(Function() f.IsDisposed, 5))
+    End Sub
+
+    <Fact>
+    Public Sub Telnet_ConnectsOnceTheHostAnswers()
+        Dim f As New frmTelnet With {.Tag = "1;999;127.0.0.1"}
+        Dim l As System.Net.Sockets.TcpListener = Nothing
+        Try
+            f.Show()
+            l = Listen()
+            Dim accepting As Threading.Tasks.Task = l.AcceptTcpClientAsync()
+            Assert.True(WaitFor(Function() accepting.IsCompleted, 5))
+        Finally
+            f.Close()
+            If l IsNot Nothing Then l.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Telnet_UnreachableHostLeavesTheWindowResponsive()
+        ' Nothing answers at 10.77.0.99: the load handler's connect fails after a few seconds.
+        Dim f As New frmTelnet With {.Tag = "1;999;10.77.0.99"}
+        Try
+            f.Show()
+            Dim sw As Stopwatch = Stopwatch.StartNew()
+            For i As Integer = 1 To 20
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Next
+            Assert.True(sw.ElapsedMilliseconds < 1500, sw.ElapsedMilliseconds & " ms")
+            Assert.True(f.Visible)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     Private Function ShowFtp(ByVal password As String) As frmFTP
         idLanguage = 1
         NewWorkingFile()
