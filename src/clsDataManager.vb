@@ -237,22 +237,25 @@ Public Class clsDataManager
 
         ftp.ServerDirectory = Remote_DIR ' our working directory
 
-        For Each fi As String In Directory.GetFiles(source)
-            eArgs.overallSize += New FileInfo(fi).Length
-        Next
-        For Each fi As String In Directory.GetFiles(source)
-            Dim currFileInfo As New FileInfo(fi)
-            eArgs.fileSize = currFileInfo.Length
+        Try
+            For Each fi As String In Directory.GetFiles(source)
+                eArgs.overallSize += New FileInfo(fi).Length
+            Next
+            For Each fi As String In Directory.GetFiles(source)
+                Dim currFileInfo As New FileInfo(fi)
+                eArgs.fileSize = currFileInfo.Length
 
-            ftp.UploadFile(fi, Path.GetFileName(fi))
-            System.Windows.Forms.Application.DoEvents()
-        Next
+                ftp.UploadFile(fi, Path.GetFileName(fi))
+                System.Windows.Forms.Application.DoEvents()
+            Next
 
 
-        'disconnect ftp
-        ftp.Close()
-        eArgs.status = ftpStatusArgs.ftpStatus.ftp_disconnected
-        RaiseEvent statusChanged(Me, eArgs)
+        Finally
+            'disconnect ftp
+            ftp.Close()
+            eArgs.status = ftpStatusArgs.ftpStatus.ftp_disconnected
+            RaiseEvent statusChanged(Me, eArgs)
+        End Try
 
     End Sub
 
@@ -269,18 +272,21 @@ Public Class clsDataManager
         ' Uploads to the server root, not to Remote_DIR.
         ftp.ServerDirectory = "/" ' current dir
 
-        Dim currFileInfo As New FileInfo(fi)
-        eArgs.overallSize = currFileInfo.Length
+        Try
+            Dim currFileInfo As New FileInfo(fi)
+            eArgs.overallSize = currFileInfo.Length
 
-        currFileInfo = New FileInfo(fi)
-        eArgs.fileSize = currFileInfo.Length
+            currFileInfo = New FileInfo(fi)
+            eArgs.fileSize = currFileInfo.Length
 
-        ftp.UploadFile(fi, Path.GetFileName(fi))
+            ftp.UploadFile(fi, Path.GetFileName(fi))
 
-        'disconnect ftp
-        ftp.Close()
-        eArgs.status = ftpStatusArgs.ftpStatus.ftp_disconnected
-        RaiseEvent statusChanged(Me, eArgs)
+        Finally
+            'disconnect ftp
+            ftp.Close()
+            eArgs.status = ftpStatusArgs.ftpStatus.ftp_disconnected
+            RaiseEvent statusChanged(Me, eArgs)
+        End Try
 
     End Sub
 
