@@ -227,6 +227,9 @@ Public Class clsDBconnector
         Finally
             If Me.connectionType = DBConnectionType.SQLite Then
                 _connSQLite.Dispose()
+                ' A disposed SQLite connection cannot be opened again, so a later connect or
+                ' reconnect gets a fresh one.
+                _connSQLite = New SQLiteConnection
             Else
                 _connMySQL.Dispose()
             End If
@@ -383,7 +386,7 @@ Public Class clsDBconnector
         If Me.connectionType = DBConnectionType.MySQL Then
             Dim nextId As Long = -1
             Try
-                nextId = Me.queryScalar("SELECT auto_increment FROM information_schema.tables WHERE table_schema='syvirex' AND table_name = '" & MySqlHelper.EscapeString(table) & "'")
+                nextId = Me.queryScalar("SELECT auto_increment FROM information_schema.tables WHERE table_schema = DATABASE() AND table_name = '" & MySqlHelper.EscapeString(table) & "'")
             Catch
 
             End Try
@@ -514,7 +517,7 @@ Public Class clsDBconnector
             _workerlist.Add(bg)
 
             AddHandler bg.DoWork, AddressOf bg_DoWork
-            AddHandler bg.RunWorkerCompleted, AddressOf bg_RunWorkerCompleted
+            AddHandler bg.RunWorkerCompleted, Sub(s, ev) bg_RunWorkerCompleted(s, ev, New asyncQueryResultObject With {.runIfDoneDelegate = runIfDone})
             arguments.ip = _srvIP.ToString.Clone()
             arguments.password = _srvPassword.Clone()
             arguments.runIfDone = runIfDone.Clone()
@@ -537,7 +540,7 @@ Public Class clsDBconnector
             _workerlist.Add(bg)
 
             AddHandler bg.DoWork, AddressOf bg_DoWork
-            AddHandler bg.RunWorkerCompleted, AddressOf bg_RunWorkerCompleted
+            AddHandler bg.RunWorkerCompleted, Sub(s, ev) bg_RunWorkerCompleted(s, ev, New asyncInsertResultObject With {.runIfDoneDelegate = runIfDone, .cancel = True})
             arguments.ip = _srvIP.ToString.Clone()
             arguments.password = _srvPassword.Clone()
             arguments.runIfDone = runIfDone.Clone()
@@ -581,62 +584,70 @@ Public Class clsDBconnector
         Dim selectconn As New MySqlConnection
         Dim start As DateTime = Now
 
-        If selectconn.State = ConnectionState.Closed Or selectconn.State = ConnectionState.Broken Then
-            Dim builder As New MySqlConnectionStringBuilder
-            builder.AllowBatch = True
-            builder.Server = arguments.ip
-            builder.UserID = arguments.user
-            builder.Password = arguments.password
-            builder.Database = arguments.dataBase
-            selectconn.ConnectionString = builder.ConnectionString
-            selectconn.Open()
-        End If
+        Try
+            If selectconn.State = ConnectionState.Closed Or selectconn.State = ConnectionState.Broken Then
+                Dim builder As New MySqlConnectionStringBuilder
+                builder.AllowBatch = True
+                builder.Server = arguments.ip
+                builder.UserID = arguments.user
+                builder.Password = arguments.password
+                builder.Database = arguments.dataBase
+                selectconn.ConnectionString = builder.ConnectionString
+                selectconn.Open()
+            End If
 
-        If TypeOf arguments Is asyncQueryArgumentsObject Then
-            Dim arg As asyncQueryArgumentsObject = arguments
-            Dim result As New asyncQueryResultObject
-            Dim tbl As New DataTable
-            Dim dataadapt As New MySqlDataAdapter(arg.sql, selectconn)
+            If TypeOf arguments Is asyncQueryArgumentsObject Then
+                Dim arg As asyncQueryArgumentsObject = arguments
+                Dim result As New asyncQueryResultObject
+                Dim tbl As New DataTable
+                Dim dataadapt As New MySqlDataAdapter(arg.sql, selectconn)
 
-            dataadapt.Fill(tbl)
-            result.dTable = tbl
-            ' Whole seconds only, since DateDiff counts second boundaries between start and now.
-            Dim dueTime = New TimeSpan(0, 0, DateDiff(DateInterval.Second, start, Now))
-            result.executionTime = dueTime
-            result.runIfDoneDelegate = arg.runIfDone.Clone()
-            e.Result = result
+                dataadapt.Fill(tbl)
+                result.dTable = tbl
+                ' Whole seconds only, since DateDiff counts second boundaries between start and now.
+                Dim dueTime = New TimeSpan(0, 0, DateDiff(DateInterval.Second, start, Now))
+                result.executionTime = dueTime
+                result.runIfDoneDelegate = arg.runIfDone.Clone()
+                e.Result = result
 
-        ElseIf TypeOf arguments Is asyncInsertArgumentsObject Then
-            Dim arg As asyncInsertArgumentsObject = arguments
-            Dim result As New asyncInsertResultObject
-            Dim cmd As New MySqlCommand
-            Dim rowsAffected As Integer
-            cmd.Connection = selectconn
-            For Each line In arg.sql
-                cmd.CommandText = line
-                ' Statements run one by one without a transaction, and the sum counts the rows
-                ' affected by all of them.
-                rowsAffected += cmd.ExecuteNonQuery()
-            Next
-            Dim dueTime = New TimeSpan(0, 0, DateDiff(DateInterval.Second, start, Now))
-            result.affectedRows = rowsAffected
-            result.executionTime = dueTime
-            result.runIfDoneDelegate = arg.runIfDone.Clone()
-            e.Result = result
+            ElseIf TypeOf arguments Is asyncInsertArgumentsObject Then
+                Dim arg As asyncInsertArgumentsObject = arguments
+                Dim result As New asyncInsertResultObject
+                Dim cmd As New MySqlCommand
+                Dim rowsAffected As Integer
+                cmd.Connection = selectconn
+                For Each line In arg.sql
+                    cmd.CommandText = line
+                    ' Statements run one by one without a transaction, and the sum counts the rows
+                    ' affected by all of them.
+                    rowsAffected += cmd.ExecuteNonQuery()
+                Next
+                Dim dueTime = New TimeSpan(0, 0, DateDiff(DateInterval.Second, start, Now))
+                result.affectedRows = rowsAffected
+                result.executionTime = dueTime
+                result.runIfDoneDelegate = arg.runIfDone.Clone()
+                e.Result = result
 
-        End If
+            End If
+        Finally
+            ' Closing hands the connection back to the pool.
+            selectconn.Close()
+        End Try
 
     End Sub
 
-    Private Sub bg_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub bg_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs, ByVal failedResult As Object)
 
         'this method is executed when backgroundworker completes task
-        If TypeOf e.Result Is asyncQueryResultObject Then
-            Dim result As asyncQueryResultObject = e.Result
+        ' A failed worker's Result throws, so the caller then gets the empty result made at the
+        ' start: no table for a query, cancel set for an insert.
+        Dim workResult As Object = If(e.Error Is Nothing, e.Result, failedResult)
+        If TypeOf workResult Is asyncQueryResultObject Then
+            Dim result As asyncQueryResultObject = workResult
             result.runIfDoneDelegate.Invoke(result.dTable, result)
 
-        ElseIf TypeOf e.Result Is asyncInsertResultObject Then
-            Dim result As asyncInsertResultObject = e.Result
+        ElseIf TypeOf workResult Is asyncInsertResultObject Then
+            Dim result As asyncInsertResultObject = workResult
             result.runIfDoneDelegate.Invoke(result.affectedRows, result)
 
         End If
@@ -668,7 +679,7 @@ Public Class clsDBconnector
 
         AddHandler bwDump.DoWork, AddressOf bwDumpWriteDumpFile
         AddHandler bwDump.ProgressChanged, AddressOf bwDumpReportProgress
-        AddHandler bwDump.RunWorkerCompleted, AddressOf bwDumpWorkDone
+        AddHandler bwDump.RunWorkerCompleted, Sub(s, ev) bwDumpWorkDone(s, ev, runIfDone)
         bwDump.RunWorkerAsync(arguments)
 
     End Sub
@@ -677,9 +688,9 @@ Public Class clsDBconnector
         'MySQL only
         Dim arguments As New MySQLrestoreArgumentsObject
         'make a fresh BW object (needed in case the old one was unhandled canceled/faulted)
-        bwDump = New BackgroundWorker
-        bwDump.WorkerReportsProgress = True
-        bwDump.WorkerSupportsCancellation = True
+        bwRestore = New BackgroundWorker
+        bwRestore.WorkerReportsProgress = True
+        bwRestore.WorkerSupportsCancellation = True
 
         arguments.ip = _srvIP.ToString.Clone()
         arguments.password = _srvPassword.Clone()
@@ -688,13 +699,10 @@ Public Class clsDBconnector
         arguments.runIfDone = runIfDone.Clone()
         arguments.user = _srvUser.Clone()
         arguments.dataBase = _srvDatabase.Clone()
-        bwRestore = New BackgroundWorker
-        bwRestore.WorkerReportsProgress = True
-        bwRestore.WorkerSupportsCancellation = True
 
         AddHandler bwRestore.DoWork, AddressOf bwRestoreWriteDumpFile
         AddHandler bwRestore.ProgressChanged, AddressOf bwRestoreReportProgress
-        AddHandler bwRestore.RunWorkerCompleted, AddressOf bwRestoreWorkDone
+        AddHandler bwRestore.RunWorkerCompleted, Sub(s, ev) bwRestoreWorkDone(s, ev, runIfDone)
         bwRestore.RunWorkerAsync(arguments)
     End Sub
 
@@ -789,7 +797,7 @@ Public Class clsDBconnector
         If sbTable.Length > 2 Then sbTable.Remove(sbTable.Length - 2, 2)
         ' This sum over the same tables is only an estimate. It drives the reported percentages
         ' and can differ from the rows actually written.
-        cmd = New MySqlCommand("SELECT SUM(table_rows) FROM `information_schema`.`tables` WHERE table_schema LIKE 'syvirex' AND table_name IN (" & sbTable.ToString & ")", selectconn)
+        cmd = New MySqlCommand("SELECT SUM(table_rows) FROM `information_schema`.`tables` WHERE table_schema = DATABASE() AND table_name IN (" & sbTable.ToString & ")", selectconn)
         Dim count As MySQLdumpProgressInfo = New MySQLdumpProgressInfo
         count.estimatedOveralltableRows = cmd.ExecuteScalar
         count.overallRowsWritten = 0
@@ -810,19 +818,19 @@ Public Class clsDBconnector
 
             'add the drop statement
             fileWriter.WriteLine("DROP TABLE IF EXISTS `" & table & "`;")
-            cmd = New MySqlCommand("SHOW CREATE TABLE " & table, selectconn)
+            cmd = New MySqlCommand("SHOW CREATE TABLE `" & table & "`", selectconn)
             rd = cmd.ExecuteReader
             rd.Read()
             fileWriter.WriteLine(rd.GetString(1) & ";" & vbNewLine)
             rd.Close()
 
-            cmd = New MySqlCommand("SELECT table_rows FROM `information_schema`.`tables` WHERE table_schema LIKE 'syvirex' AND table_name LIKE '" & table & "'", selectconn)
+            cmd = New MySqlCommand("SELECT table_rows FROM `information_schema`.`tables` WHERE table_schema = DATABASE() AND table_name LIKE '" & table & "'", selectconn)
             Dim totalTableRows As Integer = cmd.ExecuteScalar
             ' information_schema table_rows is only an estimate for InnoDB tables and can be 0 for
             ' a small table that has rows. Below 1000 the exact COUNT(*) is used instead, so such
             ' a table is not skipped.
             If totalTableRows < 1000 Then
-                cmd = New MySqlCommand("SELECT COUNT(*) FROM " & table, selectconn)
+                cmd = New MySqlCommand("SELECT COUNT(*) FROM `" & table & "`", selectconn)
                 totalTableRows = cmd.ExecuteScalar
             End If
             ' LOCK and UNLOCK are written only for tables with rows, so each LOCK has a matching
@@ -837,7 +845,7 @@ Public Class clsDBconnector
 
             ' Only one row is read, to learn the column names and .NET types that decide how each
             ' column is selected below.
-            cmd = New MySqlCommand("SELECT * FROM " & table & " LIMIT 1", selectconn)
+            cmd = New MySqlCommand("SELECT * FROM `" & table & "` LIMIT 1", selectconn)
             Dim dataadapt As New MySqlDataAdapter(cmd)
             resultTable = New DataTable
 
@@ -876,8 +884,11 @@ Public Class clsDBconnector
                         ' word NULL, which ends up in the file as a SQL NULL.
                         selectStatement.Append("QUOTE(" & col.ColumnName & "), ")
                     Else
-                        Debugger.Break()
-                        selectStatement.Append("QUOTE(" & col.ColumnName & "), ")
+                        ' Without a debugger a break would stop the program, so it breaks only
+                        ' under one. Binary values are written as hex literals, X'61FF', since
+                        ' their bytes need not be valid text.
+                        If Debugger.IsAttached Then Debugger.Break()
+                        selectStatement.Append("CONCAT('X''', HEX(" & col.ColumnName & "), ''''), ")
                     End If
                     Sqlstring.Append(col.ColumnName & ", ")
                 Next
@@ -887,7 +898,7 @@ Public Class clsDBconnector
                 End If
                 Sqlstring.Append(") VALUES " & vbNewLine)
 
-                cmd = New MySqlCommand("SELECT " & selectStatement.ToString & " FROM  " & table, selectconn)
+                cmd = New MySqlCommand("SELECT " & selectStatement.ToString & " FROM  `" & table & "`", selectconn)
                 rwreader = cmd.ExecuteReader
                 sqlValuesPart = New StringBuilder
 
@@ -958,6 +969,7 @@ Public Class clsDBconnector
         fileWriter.WriteLine("SET FOREIGN_KEY_CHECKS=1")
         fileWriter.Close()
         fs.Close()
+        selectconn.Close()
 
         count.overallRowsWritten = rowCounter
         count.rowsWritten = columnCounter
@@ -986,12 +998,14 @@ Public Class clsDBconnector
         End Try
     End Sub
 
-    Private Sub bwDumpWorkDone(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub bwDumpWorkDone(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs, ByVal runIfDone As asyncNonQueryLoaded)
         'this method is executed as when finished, raises the user delegate with the results
         'MySQL only
         Try
-            Dim result As asyncInsertResultObject = e.Result
-            If e.Cancelled Then result.cancel = True Else result.cancel = False
+            ' A cancelled or failed worker's Result throws, so the caller then gets an empty result
+            ' marked cancelled.
+            Dim result As asyncInsertResultObject = If(e.Cancelled OrElse e.Error IsNot Nothing, Nothing, e.Result)
+            If result Is Nothing Then result = New asyncInsertResultObject With {.runIfDoneDelegate = runIfDone, .cancel = True}
             result.runIfDoneDelegate.Invoke(result.affectedRows, result)
         Catch ex As Exception
         End Try
@@ -999,8 +1013,8 @@ Public Class clsDBconnector
     End Sub
 
     ''' <summary>
-    ''' Replays a dump file statement by statement. A statement is the text up to a semicolon, with
-    ''' lines joined without a separator. Failing statements are recorded in count.errors and the
+    ''' Replays a dump file statement by statement. A statement is the text up to a semicolon that
+    ''' ends a line, with lines joined without a separator. Failing statements are recorded in count.errors and the
     ''' replay carries on.
     ''' </summary>
     Private Sub bwRestoreWriteDumpFile(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
@@ -1047,11 +1061,11 @@ Public Class clsDBconnector
             count.overallBytes = fs.Length
             While filereader.EndOfStream = False
                 sqlline = filereader.ReadLine
-                If sqlline.Contains(";") = True Then
+                If sqlline.TrimEnd.EndsWith(";") = True Then
                     While sqlline.Contains(";")
-                        ' Each semicolon on the line ends one statement, so a single line can hold
-                        ' several statements.
-                        statementIndex = sqlline.IndexOf(";")
+                        ' Only the semicolon that ends the line ends the statement, so one inside a
+                        ' quoted value stays in it. A line with several statements runs as one batch.
+                        statementIndex = sqlline.LastIndexOf(";")
                         sqlstring.Append(sqlline.Substring(0, statementIndex))
                         cmd = New MySqlCommand(sqlstring.ToString, selectconn)
                         Try
@@ -1099,7 +1113,7 @@ Public Class clsDBconnector
             result.executionTime = dueTime
             e.Result = result
         End If
-
+        selectconn.Close()
 
     End Sub
 
@@ -1113,12 +1127,14 @@ Public Class clsDBconnector
         End Try
     End Sub
 
-    Private Sub bwRestoreWorkDone(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub bwRestoreWorkDone(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs, ByVal runIfDone As asyncNonQueryLoaded)
         'MySQL only
 
         Try
-            Dim result As asyncInsertResultObject = e.Result
-            If e.Cancelled Then result.cancel = True Else result.cancel = False
+            ' A cancelled or failed worker's Result throws and a missing dump file sets none, so the
+            ' caller then gets an empty result marked cancelled.
+            Dim result As asyncInsertResultObject = If(e.Cancelled OrElse e.Error IsNot Nothing, Nothing, e.Result)
+            If result Is Nothing Then result = New asyncInsertResultObject With {.runIfDoneDelegate = runIfDone, .cancel = True}
             result.runIfDoneDelegate.Invoke(result.affectedRows, result)
         Catch
         End Try
@@ -1151,7 +1167,7 @@ Public Class clsDBconnector
         'this event is raised when MySQL Server responds with a warning on execute of SQL statement
         'MySQL onlyd
 
-        MsgBox(Join(args.errors, "; "), MsgBoxStyle.Critical)
+        MsgBox(Join(args.errors.Select(Function(err) err.Message).ToArray, "; "), MsgBoxStyle.Critical)
     End Sub
 
     ''' <summary>

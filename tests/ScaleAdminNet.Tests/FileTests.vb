@@ -158,6 +158,13 @@ Public Class FileTests
     End Sub
 
     <Fact>
+    Public Sub Disconnected_WorkingFileOpensAgainOnTheNextQuery()
+        NewWorkingFile()
+        db1.disconnect()
+        Assert.Equal(1L, db1.queryScalar("SELECT COUNT(*) FROM Parameter WHERE idParameter = 9"))
+    End Sub
+
+    <Fact>
     Public Sub About_ShowsTheBoxEachTime()
         Dim About = Function() Global.ScaleAdmin.Net.My.MyProject.Forms.frmAboutNew
         For i As Integer = 1 To 2

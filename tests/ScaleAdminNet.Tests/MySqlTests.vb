@@ -73,6 +73,15 @@ Public Class MySqlTests
         c.queryDatatableAsync("SELECT name FROM t_async ORDER BY id", Sub(t, e) table = t)
         Assert.True(WaitFor(Function() table IsNot Nothing))
         Assert.Equal({"x", "y", "z"}, table.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        ' A failing query reaches its callback with no table; each finished worker gives its
+        ' connection back, so five queries leave no five more connections on the server.
+        Dim before As Long = c.queryScalar("SELECT COUNT(*) FROM information_schema.processlist")
+        For i As Integer = 1 To 5
+            Dim failed As Boolean = False
+            c.queryDatatableAsync("SELECT * FROM t_missing", Sub(t, e) failed = t Is Nothing)
+            Assert.True(WaitFor(Function() failed))
+        Next
+        Assert.True(CLng(c.queryScalar("SELECT COUNT(*) FROM information_schema.processlist")) < before + 5)
         c.disconnect()
     End Sub
 
@@ -81,8 +90,9 @@ Public Class MySqlTests
         Exec("DROP TABLE IF EXISTS d_people, d_events, test.d_people, test.d_events",
              "CREATE TABLE d_people (id INT PRIMARY KEY, name VARCHAR(40), note TEXT, weight DOUBLE, price DECIMAL(8,2), big BIGINT)",
              "INSERT INTO d_people VALUES (1, 'O''Neil', 'a \\ b', 72.5, 19.99, 9000000000), (2, NULL, NULL, NULL, NULL, NULL), (3, 'Müller', '', -0.25, 0, -1)",
-             "CREATE TABLE d_events (id INT PRIMARY KEY, at DATETIME, day DATE, people INT)",
-             "INSERT INTO d_events VALUES (1, '2024-03-05 07:08:09', '2024-12-31', 1), (2, NULL, NULL, NULL)")
+             "INSERT INTO d_people VALUES (4, 'a; b', 'c;', 1, 1, 1)",
+             "CREATE TABLE d_events (id INT PRIMARY KEY, at DATETIME, day DATE, people INT, data BLOB)",
+             "INSERT INTO d_events VALUES (1, '2024-03-05 07:08:09', '2024-12-31', 1, 0x61FF), (2, NULL, NULL, NULL, NULL)")
         Dim c As clsDBconnector = Connector()
         Dim file As String = Path.GetTempFileName()
         Dim dumped As asyncInsertResultObject = Nothing
@@ -96,7 +106,56 @@ Public Class MySqlTests
         For Each t In {"d_people", "d_events"}
             Assert.Equal(Rows(c, "SELECT * FROM " & t & " ORDER BY id"), Rows(c, "SELECT * FROM test." & t & " ORDER BY id"))
         Next
+        Assert.Equal("61FF", c.queryScalar("SELECT HEX(data) FROM test.d_events WHERE id = 1"))
+        ' A cancelled dump and a restore of a missing file reach their callbacks as cancelled.
+        dumped = Nothing
+        c.dumpMysql(file, Sub(n, e) dumped = e, Sub(p, e) Return)
+        c.cancelMySQLdump()
+        Assert.True(WaitFor(Function() dumped IsNot Nothing, 60))
+        Assert.True(dumped.cancel)
+        restored = Nothing
+        c.restoreDump(file & ".missing", Sub(n, e) restored = e, Sub(p, e) Return)
+        Assert.True(WaitFor(Function() restored IsNot Nothing))
+        Assert.True(restored.cancel)
         c.disconnect()
         IO.File.Delete(file)
+    End Sub
+
+    <Fact>
+    Public Sub AnotherDatabase_GivesItsNextIdAndDumps()
+        Exec("DROP TABLE IF EXISTS test.o_items", "CREATE TABLE test.o_items (id INT AUTO_INCREMENT PRIMARY KEY, name VARCHAR(20))",
+             "INSERT INTO test.o_items (name) VALUES ('a'), ('b')", "ANALYZE TABLE test.o_items")
+        Dim c As New clsDBconnector(IPAddress.Parse(Host), User, Password, "test")
+        c.connect()
+        Assert.Equal(3L, c.getNextID("o_items"))
+        Dim file As String = Path.GetTempFileName()
+        Dim dumped As asyncInsertResultObject = Nothing
+        c.dumpMysql(file, Sub(n, e) dumped = e, Sub(p, e) Return)
+        Assert.True(WaitFor(Function() dumped IsNot Nothing, 60))
+        Assert.False(dumped.cancel)
+        Assert.Contains("'b'", IO.File.ReadAllText(file))
+        c.disconnect()
+        IO.File.Delete(file)
+    End Sub
+
+    <Fact>
+    Public Sub ServerWarning_ShowsItsMessage()
+        Dim c As clsDBconnector = Connector()
+        Dim shown As String = Nothing
+        Dim t As New Timer With {.Interval = 800}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               Dim box As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                               shown = String.Join(" ", box.Controls.Cast(Of Control).Select(Function(x) x.Text)) & box.Text
+                               box.Close()
+                           End Sub
+        t.Start()
+        Try
+            Assert.Equal(0L, CLng(c.queryScalar("SELECT CAST('x' AS SIGNED)")))
+            Assert.NotNull(shown)
+        Finally
+            t.Dispose()
+            c.disconnect()
+        End Try
     End Sub
 End Class
