@@ -1014,8 +1014,8 @@ Public Class clsDBconnector
 
     ''' <summary>
     ''' Replays a dump file statement by statement. A statement is the text up to a semicolon that
-    ''' ends a line, with lines joined without a separator. Failing statements are recorded in count.errors and the
-    ''' replay carries on.
+    ''' ends a line, with lines joined without a separator. Failing statements are recorded in
+    ''' count.errors and the replay carries on.
     ''' </summary>
     Private Sub bwRestoreWriteDumpFile(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         'MySQL only

@@ -123,10 +123,13 @@ Public Class MySqlTests
 
     <Fact>
     Public Sub AnotherDatabase_GivesItsNextIdAndDumps()
-        Exec("DROP TABLE IF EXISTS test.o_items", "CREATE TABLE test.o_items (id INT AUTO_INCREMENT PRIMARY KEY, name VARCHAR(20))",
-             "INSERT INTO test.o_items (name) VALUES ('a'), ('b')", "ANALYZE TABLE test.o_items")
         Dim c As New clsDBconnector(IPAddress.Parse(Host), User, Password, "test")
         c.connect()
+        ' test keeps only o_items, a name that syvirex lacks, so the dump's row count comes from test.
+        For Each r As DataRow In c.queryDatatable("SHOW TABLES").Rows
+            Exec("DROP TABLE test.`" & CStr(r(0)) & "`")
+        Next
+        Exec("CREATE TABLE test.o_items (id INT AUTO_INCREMENT PRIMARY KEY, name VARCHAR(20))", "INSERT INTO test.o_items (name) VALUES ('a'), ('b')")
         Assert.Equal(3L, c.getNextID("o_items"))
         Dim file As String = Path.GetTempFileName()
         Dim dumped As asyncInsertResultObject = Nothing
