@@ -30,9 +30,10 @@ Public Class BitmapItem
     ''' <param name="g">The graphics area to be used for the drawing. This is important to get the right size of the printed area</param>
     ''' <returns>System.Drawing.SizeF the size of the box occurred by printing</returns>
     Public Function getDrawingSize(ByRef g As Graphics) As SizeF
-        ' Image must be set. Example: an image 100 pixels wide at 96 dpi gives a width of 100
-        ' * 96 * 0.254 = 2438.4.
-        Dim mySizeF As New SizeF(Image.Width * Image.HorizontalResolution * 0.254, Image.Height * Image.VerticalResolution * 0.254)
+        ' Image must be set. The size is the image's own (pixels / dpi inches) in points, the unit
+        ' clsgridPrinter draws its pages in. Example: an image 100 pixels wide at 96 dpi gives a
+        ' width of 100 / 96 * 72 = 75.
+        Dim mySizeF As New SizeF(Image.Width / Image.HorizontalResolution * 72, Image.Height / Image.VerticalResolution * 72)
         Return mySizeF
     End Function
     Public Sub DrawContent(ByRef g As Graphics, ByVal beginAt As PointF)

@@ -321,6 +321,7 @@ Public Class HeaderFooterLine
 
         Dim rectPen As New Pen(Color.Red, 0.1)
         rectPen.DashStyle = System.Drawing.Drawing2D.DashStyle.Dot
+        rectPen.Dispose()
 
     End Sub
 

@@ -13,8 +13,9 @@ Public Class clsResizer
         If f.FormBorderStyle > 0 Then menu = 35
         If Width > 0 Then ox = Width Else ox = f.Width
         If Height > 0 Then oy = Height - menu Else oy = f.Height - menu
-        ' Only two levels of controls are recorded, keyed by Name. A repeated name makes Add
-        ' throw.
+        ' Two levels of controls are recorded here, keyed by Name; deeper ones are recorded by
+        ' rezize when it first reaches them, still unscaled, in the ResizeEnd call below. A
+        ' repeated name makes Add throw.
         For Each cc As Control In f.Controls
             If cc.Name IsNot Nothing Then
                 include.Add(cc.Name, New coordinates(cc.Left, cc.Top, cc.Width, cc.Height, cc.Font))
@@ -32,9 +33,11 @@ Public Class clsResizer
     End Sub
     Dim include As New SortedList(Of String, coordinates)
     Private Sub rezize(ByRef o As Control, ByVal fx As Single, ByVal fy As Single)
-        ' The control stays hidden while it and its children change, so it is not repainted at
-        ' every step.
-        o.Visible = False
+        ' A shown control stays hidden while it and its children change, so it is not repainted at
+        ' every step. A control that does not show (hidden by the program, or under a parent hidden
+        ' here) is left as it is, so it shows again with its parent only if it did before.
+        Dim shown As Boolean = o.Visible
+        If shown Then o.Visible = False
         For Each c As Control In o.Controls
             If c.Name <> Nothing AndAlso c.Name <> String.Empty Then
                 rezize(c, fx, fy)
@@ -42,6 +45,7 @@ Public Class clsResizer
         Next
 
         If o.Name <> Nothing AndAlso o.Name <> String.Empty Then
+            If Not include.ContainsKey(o.Name) Then include.Add(o.Name, New coordinates(o.Left, o.Top, o.Width, o.Height, o.Font))
             Dim cc As Font = include(o.Name).controlfont
             o.Width = include(o.Name).width * fx
             o.Height = include(o.Name).height * fy
@@ -49,11 +53,14 @@ Public Class clsResizer
             o.Top = include(o.Name).y * fy
 
             ' Font size follows only the vertical factor, so 1.5 turns 8 pt into 12 pt. A size of
-            ' zero is skipped.
+            ' zero is skipped. The font made by the previous resize is disposed; the recorded one
+            ' is kept.
+            Dim old As Font = o.Font
             If cc IsNot Nothing AndAlso cc.Size * fy > 0 Then o.Font = New Font(cc.Name, cc.Size * fy, cc.Style)
+            If old IsNot cc AndAlso old IsNot o.Font Then old.Dispose()
         End If
 
-        o.Visible = True
+        If shown Then o.Visible = True
 
     End Sub
     Private Sub ResizeEnd(ByVal sender As Object, ByVal e As EventArgs)

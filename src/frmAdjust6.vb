@@ -14,6 +14,7 @@ Public Class frmAdjust6
             idscale = CInt(p(0))
         Else
             Me.Close()
+            Exit Sub
         End If
         Call translate_form(Me)
         ' Get_Data may return Nothing. In that case all boxes are left empty.

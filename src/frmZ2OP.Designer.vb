@@ -90,7 +90,7 @@ Partial Class frmZ2OP
         '
         'T_SET
         '
-        Me.T_SET.BackgroundImage = Global.ScaleAdmin.Net.My.Resources.Resources.Z2_T_SYS
+        Me.T_SET.BackgroundImage = Global.ScaleAdmin.Net.My.Resources.Resources.Z1_T_B
         Me.T_SET.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.T_SET.FlatAppearance.BorderSize = 0
         Me.T_SET.FlatStyle = System.Windows.Forms.FlatStyle.Flat

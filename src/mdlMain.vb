@@ -270,7 +270,7 @@ Module mdlMain
 
             Return dta.Rows(0)("TEXT")
         Else
-            query = "INSERT INTO text (idLanguage, FormName, ControlName, ColumnName, Text) VALUES(" & idLanguage & ", '" & SqlEscape(formName.ToUpper) & "', '" & SqlEscape(ControlName.ToUpper) & "', '" & SqlEscape(columnname) & "', '" & SqlEscape(Text) & " ')"
+            query = "INSERT INTO text (idLanguage, FormName, ControlName, ColumnName, Text) VALUES(" & idLanguage & ", '" & SqlEscape(formName.ToUpper) & "', '" & SqlEscape(ControlName.ToUpper) & "', '" & SqlEscape(columnname) & "', '" & SqlEscape(Text) & "')"
             db.insertData(query)
             Return Text
         End If

@@ -318,8 +318,9 @@ Public Class printableDataGridView
     Default Public ReadOnly Property item(ByVal columnIndex As Integer, ByVal rowIndex As Integer) As DataGridViewCell
         Get
             ' The indices refer to the print lists, not to the grid. In selection mode row 0
-            ' is the first selected row, which need not be grid row 0.
-            Return Rows.Item(rowIndex).Cells(columnIndex)
+            ' is the first selected row, which need not be grid row 0, and column 0 the first
+            ' selected column.
+            Return Rows.Item(rowIndex).Cells(Columns.Item(columnIndex).Index)
         End Get
     End Property
 
@@ -341,10 +342,10 @@ Public Class printableDataGridView
         ' The height counts the header, the footer and the column header once each.
         DataRectangle.Height = headerSize.Height + footerSize.Height + ColumnHeaderHeight
 
-        ' Every row of the grid is counted here, not only the printed rows. Each row takes
+        ' Only the printed rows are counted, as PrintRange picked them. Each row takes
         ' RowHeight plus one RowLinePen width. Example: 50 rows with RowHeight 18 and a pen
         ' width of 1 add 50 * 19 = 950.
-        For Each curRow As DataGridViewRow In _orgGrid.Rows
+        For Each curRow As DataGridViewRow In Rows
             DataRectangle.Height = DataRectangle.Height + (RowHeight + RowLinePen.Width)
 
         Next
@@ -415,7 +416,7 @@ Public Class printableDataGridView
                 x = Position.X + rowHeaderWidth * scale
                 For Each curColumn As DataGridViewColumn In Columns
                     If curColumn.Visible Then
-                        g.DrawString(Convert.ToString(item(curColumn.Index, r).FormattedValue), DataFont, Brushes.Black, New RectangleF(x + 2, y, curColumn.Width * scale - 4, RowHeight), sf)
+                        g.DrawString(Convert.ToString(item(Columns.IndexOf(curColumn), r).FormattedValue), DataFont, Brushes.Black, New RectangleF(x + 2, y, curColumn.Width * scale - 4, RowHeight), sf)
                         x = x + curColumn.Width * scale
                     End If
                 Next

@@ -55,4 +55,25 @@ Public Class PanelTests
             f.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Resizer_ScalesAControlThreeLevelsDownAndLeavesHiddenControlsHidden()
+        Dim f As New Form With {.FormBorderStyle = FormBorderStyle.None, .Size = New Drawing.Size(400, 300)}
+        Dim panel As New Panel With {.Name = "panel", .Bounds = New Drawing.Rectangle(0, 0, 200, 150)}
+        Dim group As New GroupBox With {.Name = "group", .Bounds = New Drawing.Rectangle(10, 10, 100, 100)}
+        Dim key As New Button With {.Name = "key", .Bounds = New Drawing.Rectangle(10, 20, 30, 30), .Visible = False}
+        Dim note As New Label With {.Name = "note", .Bounds = New Drawing.Rectangle(250, 10, 50, 20), .Visible = False}
+        group.Controls.Add(key)
+        panel.Controls.Add(group)
+        f.Controls.AddRange({panel, note})
+        f.Show()
+        Try
+            Dim rez As New clsResizer(f)
+            f.Size = New Drawing.Size(800, 600)
+            Assert.Equal(New Drawing.Rectangle(20, 40, 60, 60), key.Bounds)
+            Assert.Equal({True, True, False, False}, {panel.Visible, group.Visible, key.Visible, note.Visible})
+        Finally
+            f.Close()
+        End Try
+    End Sub
 End Class

@@ -106,4 +106,36 @@ Public Class PrintTests
             Assert.Equal(c.Page, rowPages(1)(0))
         Next
     End Sub
+
+    <Fact>
+    Public Sub PrintSelection_MeasuresTheSelectedRowsAndReadsTheSelectedColumns()
+        Dim gridprint As printableDataGridView = AddGrid(NewPrinter(), 5)
+        Dim grid As DataGridView = host.Controls.OfType(Of DataGridView).Last
+        Dim g As Graphics = host.CreateGraphics
+        Dim all As Single = gridprint.getPrintRect(g).Height
+        grid.SelectionMode = DataGridViewSelectionMode.FullRowSelect
+        grid.ClearSelection()
+        grid.Rows(1).Selected = True
+        grid.Rows(3).Selected = True
+        gridprint.PrintRange = printableDataGridView.PrintRangeEnum.printSelection
+        Assert.Equal(all - 3 * (gridprint.RowHeight + gridprint.RowLinePen.Width), gridprint.getPrintRect(g).Height)
+
+        For Each c As DataGridViewColumn In grid.Columns
+            c.SortMode = DataGridViewColumnSortMode.NotSortable
+        Next
+        grid.SelectionMode = DataGridViewSelectionMode.FullColumnSelect
+        grid.ClearSelection()
+        grid.Columns(2).Selected = True
+        gridprint.PrintRange = printableDataGridView.PrintRangeEnum.printSelection
+        Assert.Equal("v1", gridprint(0, 0).Value)
+    End Sub
+
+    <Fact>
+    Public Sub BitmapItem_MeasuresTheImageAtItsResolutionInPoints()
+        Dim image As New Bitmap(96, 48)
+        image.SetResolution(96, 96)
+        Dim item As New BitmapItem With {.Image = image}
+        ' An inch by half an inch is 72 x 36 points, the unit clsgridPrinter draws its pages in.
+        Assert.Equal(New SizeF(72, 36), item.getDrawingSize(host.CreateGraphics))
+    End Sub
 End Class
