@@ -49,19 +49,22 @@ Public Class clsMWS
     End Function
 
     Private Sub tmrpoll_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmrpoll.Elapsed
-        ' Only a change of status sets the flag. A steady status leaves it alone.
-        If mb.status <> ONLINE Then
-            ONLINE = mb.status
+        ' Only a change of status sets the flag. A steady status leaves it alone. A tick that was
+        ' already running or queued when KILL released mb does nothing.
+        Dim m As clsModbus = mb
+        If m IsNot Nothing AndAlso m.status <> ONLINE Then
+            ONLINE = m.status
             statechanged = True
         End If
     End Sub
     Private Sub tmrKeepAlive_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmrKeepAlive.Elapsed
     End Sub
     ''' <summary>
-    ''' Polling stops before mb is released, because the poll handler reads mb.status.
+    ''' Polling and the keep-alive stop before mb is released.
     ''' </summary>
     Public Sub KILL()
         tmrpoll.Enabled = False
+        tmrKeepAlive.Enabled = False
         mb.dispose()
         mb = Nothing
     End Sub

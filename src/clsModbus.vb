@@ -35,7 +35,7 @@ Public Class clsModbus
         tmr.Enabled = False
         enable = False
         Disconnect()
-        MWSclient.Close()
+        MWSclient?.Close()
         MWSclient = Nothing
         MWSstream = Nothing
     End Sub
@@ -49,8 +49,8 @@ Public Class clsModbus
             ' Connect returns before the connection exists. status only becomes True in
             ' Endconnect, and isconnecting stops the timer from starting a second attempt in the
             ' meantime.
-            MWSclient.BeginConnect(IP, prt, AddressOf Endconnect, Nothing)
             isconnecting = True
+            MWSclient.BeginConnect(IP, prt, AddressOf Endconnect, Nothing)
         Catch ex As Exception
             isconnecting = False
             MWSclient.Close()
@@ -59,13 +59,13 @@ Public Class clsModbus
         End Try
     End Function
     ''' <summary>
-    ''' Runs as the BeginConnect callback on a thread-pool thread. If the connection failed, status
-    ''' stays False and the next tick tries again.
+    ''' Runs as the BeginConnect callback on a thread-pool thread. If the connection failed, the
+    ''' client is closed, status stays False and the next tick tries again.
     ''' </summary>
     Private Sub Endconnect(ByVal ar As IAsyncResult)
         isconnecting = False
         Try
-
+            MWSclient.EndConnect(ar)
             If MWSclient.Connected Then
                 MWSstream = MWSclient.GetStream
                 MWSstream.ReadTimeout = 2000
@@ -73,14 +73,14 @@ Public Class clsModbus
                 status = True
             End If
         Catch ex As Exception
-
+            MWSclient.Close()
         End Try
 
     End Sub
 
     Private Sub Disconnect()
         isconnecting = False
-        MWSclient.Close()
+        MWSclient?.Close()
         ' Blocks the calling thread for one second. When called from tmr_Tick, that is the UI
         ' thread.
         Threading.Thread.Sleep(1000)
@@ -99,7 +99,8 @@ Public Class clsModbus
 
     Public Function GetData(ByVal Address As Integer, ByVal Length As Integer) As Byte()
         Try
-            ' test changes with every request, counting 1 to 255 and then wrapping to 1.
+            ' test is the transaction id; it changes with every request, counting 1 to 255 and then
+            ' wrapping to 1. The protocol id in bytes 2 and 3 stays 0.
             If test < 255 Then
                 test += 1
             Else
@@ -112,9 +113,9 @@ Public Class clsModbus
             Dim DataArray((Length * 2) - 1) As Byte
 
             SendArray(0) = 0
-            SendArray(1) = 1
+            SendArray(1) = test
             SendArray(2) = 0
-            SendArray(3) = test
+            SendArray(3) = 0
             SendArray(4) = 0
             ' Byte 5 counts the 6 bytes that follow. Byte 7 holds function code 4, followed by the
             ' start address and the register count, each written high byte first.
@@ -125,7 +126,9 @@ Public Class clsModbus
             VC.inttobytes(Length, 10, SendArray)
 
             MWSstream.Write(SendArray, 0, SendArray.Length)
-            MWSstream.Read(EMPArray, 0, (Length * 2 + 12))
+            ReadReply(EMPArray)
+            ' An exception reply carries the function code with bit 7 set and no data.
+            If EMPArray(7) <> 4 Then Return Nothing
 
             ' Register data starts at byte 9 of the reply, after the 7-byte header, the function
             ' code and the byte count. Each register takes two bytes.
@@ -146,26 +149,31 @@ Public Class clsModbus
                 test = 1
             End If
 
-            Dim SendArray(Data.Length + 12) As Byte
+            Dim SendArray(Data.Length + 16) As Byte
             Dim EMPArray(Length * 2 + 12) As Byte
             Dim DataArray((Length * 2) - 1) As Byte
 
             SendArray(0) = 0
-            SendArray(1) = 1
+            SendArray(1) = test
             SendArray(2) = 0
-            SendArray(3) = test
+            SendArray(3) = 0
             SendArray(4) = 0
-            SendArray(5) = Data.Length + 12 - 5
+            SendArray(5) = Data.Length + 11
             SendArray(6) = 0
+            ' Function 23 reads Length registers from Address after writing Data to the registers
+            ' from Address on: read address and count, write address and count, byte count, data.
             SendArray(7) = 23
             VC.inttobytes(Address, 8, SendArray)
-            VC.inttobytes(Data.Length / 2, 10, SendArray)
-            SendArray(12) = (Data.Length)
+            VC.inttobytes(Length, 10, SendArray)
+            VC.inttobytes(Address, 12, SendArray)
+            VC.inttobytes(Data.Length / 2, 14, SendArray)
+            SendArray(16) = (Data.Length)
 
-            Array.Copy(Data, 0, SendArray, 13, Data.Length)
+            Array.Copy(Data, 0, SendArray, 17, Data.Length)
 
             MWSstream.Write(SendArray, 0, SendArray.Length)
-            MWSstream.Read(EMPArray, 0, (Length * 2 + 12))
+            ReadReply(EMPArray)
+            If EMPArray(7) <> 23 Then Return Nothing
 
             Array.Copy(EMPArray, 9, DataArray, 0, Length * 2)
             Return DataArray
@@ -198,11 +206,10 @@ Public Class clsModbus
             Array.Copy(Data, 0, SendArray, 13, Data.Length)
 
             MWSstream.Write(SendArray, 0, SendArray.Length)
-            MWSstream.Read(EMPArray, 0, 12)
+            ReadReply(EMPArray)
 
-            If EMPArray.Length > 0 Then
-                SendData = True
-            End If
+            ' The device confirms a write with function code 16; an exception reply has bit 7 set.
+            SendData = (EMPArray(7) = 16)
 
             ' Lets the UI process pending messages, including timer ticks, before returning.
             Application.DoEvents()
@@ -214,4 +221,17 @@ Public Class clsModbus
         End Try
     End Function
 
+    ''' <summary>
+    ''' Reads one whole reply frame into buffer, however many reads it takes: the 6 header bytes,
+    ''' then as many bytes as their length field counts. A closed connection throws.
+    ''' </summary>
+    Private Sub ReadReply(ByVal buffer() As Byte)
+        Dim got As Integer = 0, need As Integer = 6
+        Do While got < need
+            Dim n As Integer = MWSstream.Read(buffer, got, need - got)
+            If n = 0 Then Throw New IO.EndOfStreamException()
+            got += n
+            If got = 6 AndAlso need = 6 Then need += buffer(4) * 256 + buffer(5)
+        Loop
+    End Sub
 End Class

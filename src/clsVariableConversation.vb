@@ -5,9 +5,10 @@
 ''' </summary>
 Public Class clsVariableConversation
     ''' <summary>
-    ''' A bit outside 0 to 7 leaves the array unchanged.
+    ''' A bit outside 0 to 7 leaves the array unchanged. As in toBit, only writing bit 7 advances
+    ''' index, so a caller writing bits 0 to 7 in order moves on to the next byte.
     ''' </summary>
-    Public Sub bittobytes(ByVal b As Boolean, ByVal bit As Integer, ByVal index As Integer, ByRef ARRAY() As Byte)
+    Public Sub bittobytes(ByVal b As Boolean, ByVal bit As Integer, ByRef index As Integer, ByRef ARRAY() As Byte)
         Try
             Select Case bit
                 Case 0

@@ -28,8 +28,7 @@ Public Class frmIPChange
 
         Application.DoEvents()
 
-        Dim strSQL As String = "UPDATE scale SET ipaddress = '" & Replace(Me.txtIP.Text, "'", "''") & "', netmask = '" & Replace(Me.txtMASK.Text, "'", "''") & "', GateWay = '" & Replace(Me.txtGATE.Text, "'", "''") & "' WHERE idScale = " & Me.idScale
-        Me.dbb.insertData(strSQL)
+        Me.dbb.queryParameters("UPDATE scale SET ipaddress = @p0, netmask = @p1, GateWay = @p2 WHERE idScale = @p3", Me.txtIP.Text, Me.txtMASK.Text, Me.txtGATE.Text, Me.idScale)
 
 
         ' The main tree is refreshed after the database update so it shows the new address.

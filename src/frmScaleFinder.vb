@@ -118,7 +118,8 @@ Public Class frmScaleFinder
             Dim cell As DataGridViewCellCollection = row.Cells
             If cell(7).Value = "0" Then
                 'Add
-                'get idScaletype
+                'get idScaletype; a type that no allowed type matches gives 0, not the last row's
+                idscaletype = 0
                 For Each styp As String In Me.Allowed_Scaletypes
                     If styp = Mid(CStr(cell(6).Value), 1, styp.Length) Then
                         sql = "SELECT idscaletype FROM scaletype WHERE identifier = '" & styp & "'"
@@ -228,7 +229,7 @@ Public Class frmScaleFinder
                 Thread.Sleep(100)
             Loop
         Catch ex As Exception
-            Debugger.Break()
+            MsgBox(ex.Message)
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -242,7 +243,9 @@ Public Class frmScaleFinder
         If dt.Rows.Count > 0 Then
             For i As Integer = 0 To dt.Rows.Count - 1
                 With dt.Rows(i)
-                    Grid.Rows.Add(.Item("description"), .Item("number"), .Item("serialno"), .Item("ipaddress"), .Item("NetMask"), .Item("Gateway"), .Item("idscaletype"), .Item("idscale"))
+                    ' The type column holds the type's identifier, as for found scales, so that a
+                    ' removed scale that is added back finds its type again.
+                    Grid.Rows.Add(.Item("description"), .Item("number"), .Item("serialno"), .Item("ipaddress"), .Item("NetMask"), .Item("Gateway"), db1.queryParameters("SELECT identifier FROM scaletype WHERE idscaletype = @p0", .Item("idscaletype")).Rows(0).Item(0), .Item("idscale"))
                 End With
             Next
         End If

@@ -16,8 +16,8 @@ Public Class clsSimScale
     Private mem(131071) As Byte
 
     ''' <summary>
-    ''' Function 23 as the program sends it has no read count: the reply is the display block of 17
-    ''' registers that follows the written registers (two 16-character lines and a status word).
+    ''' Function 23 writes the key registers and reads the display block of 17 registers (two
+    ''' 16-character lines and a status word), which this scale keeps at the read address.
     ''' </summary>
     Private Const DisplayRegs As Integer = 17
     ''' <summary>
@@ -145,14 +145,15 @@ Public Class clsSimScale
 
 #Region "Modbus"
     ''' <summary>
-    ''' Each request is the 7-byte header (bytes 0 to 3 are echoed as received, bytes 4 and 5 count
-    ''' what follows, byte 6 is the unit) and the function's data.
+    ''' Each request is the 7-byte header (bytes 0 and 1 the transaction id and 2 and 3 the protocol
+    ''' id, echoed as received, bytes 4 and 5 count what follows, byte 6 is the unit) and the
+    ''' function's data. A protocol id other than 0 is not Modbus: the connection is dropped.
     ''' </summary>
     Private Sub ServeModbus(ByVal c As TcpClient)
         Dim st As NetworkStream = c.GetStream()
         Do
             Dim head() As Byte = ReadFull(st, 7)
-            If head Is Nothing Then Exit Do
+            If head Is Nothing OrElse head(2) <> 0 OrElse head(3) <> 0 Then Exit Do
             Dim pdu() As Byte = ReadFull(st, head(4) * 256 + head(5) - 1)
             If pdu Is Nothing Then Exit Do
             Dim answer() As Byte = Execute(pdu)
@@ -167,8 +168,9 @@ Public Class clsSimScale
     End Sub
 
     ''' <summary>
-    ''' Function 4 reads registers, 16 writes them, and 23 writes the key registers and answers with
-    ''' the display block after them. Anything else gets exception 1, a range past the memory 2.
+    ''' Function 4 reads registers, 16 writes them, and 23 (read address and count, write address and
+    ''' count, byte count, data) writes the key registers and answers with the display block at the
+    ''' read address. Anything else gets exception 1, a range past the memory 2.
     ''' </summary>
     Function Execute(ByVal pdu() As Byte) As Byte()
         Dim fc As Byte = pdu(0)
@@ -184,19 +186,22 @@ Public Class clsSimScale
                     Array.Copy(pdu, 6, mem, reg * 2, Math.Min(count * 2, pdu.Length - 6))
                     Return New Byte() {fc, pdu(1), pdu(2), pdu(3), pdu(4)}
                 Case 23
-                    Array.Copy(pdu, 6, mem, reg * 2, Math.Min(count * 2, pdu.Length - 6))
-                    Dim disp As Integer = (reg + count) * 2
-                    If disp + DisplayRegs * 2 > mem.Length Then Return New Byte() {fc Or &H80, 2}
-                    If count > 0 AndAlso mem(reg * 2) <> 0 Then
-                        lastKey = mem(reg * 2)
+                    If pdu.Length < 10 Then Return New Byte() {fc Or &H80, 3}
+                    Dim wreg As Integer = pdu(5) * 256 + pdu(6), wcount As Integer = pdu(7) * 256 + pdu(8)
+                    Dim disp As Integer = reg * 2
+                    If (wreg + wcount) * 2 > mem.Length OrElse disp + DisplayRegs * 2 > mem.Length Then Return New Byte() {fc Or &H80, 2}
+                    Array.Copy(pdu, 10, mem, wreg * 2, Math.Min(wcount * 2, pdu.Length - 10))
+                    Dim status As Byte = If(wcount > 0, mem(wreg * 2 + 1), 0)
+                    If wcount > 0 AndAlso mem(wreg * 2) <> 0 Then
+                        lastKey = mem(wreg * 2)
                         keyCount += 1
                     End If
                     Dim lines As String = Fit(TypeString, 5) & Fit(Weight().ToString("0.000", CultureInfo.InvariantCulture).PadLeft(8), 8) & " kg"
                     If keyCount > 0 Then lines &= Fit("Key " & Chr(lastKey) & " #" & keyCount, 16) Else lines &= Fit("Serial " & Serial, 16)
                     Encoding.ASCII.GetBytes(lines, 0, 32, mem, disp)
                     mem(disp + 32) = 0
-                    mem(disp + 33) = If(count > 0, mem(reg * 2 + 1), 0)
-                    Return Registers(fc, disp, DisplayRegs * 2)
+                    mem(disp + 33) = status
+                    Return Registers(fc, disp, count * 2)
                 Case Else
                     Return New Byte() {fc Or &H80, 1}
             End Select

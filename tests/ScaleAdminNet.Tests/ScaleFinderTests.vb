@@ -33,6 +33,8 @@ Public Class ScaleFinderTests
         f.Show()
         Assert.Equal(2, f.Grid.Rows.Count)
         Assert.Equal(0, f.FindGrid.Rows.Count)
+        ' Saved scales show their type as found scales do, so one removed and added back keeps it.
+        Assert.Equal({"SE", "Z1"}, f.Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(6).Value)).OrderBy(Function(t) t).ToArray())
         Dim kept As String = f.Grid.Rows(0).Cells(2).Value
         f.Grid.Rows(0).Cells(0).Value = "Left 'A'"
         Dim removed As String = f.Grid.Rows(1).Cells(2).Value

@@ -43,6 +43,12 @@ Public Class UpDownLoadTests
         Assert.Equal(New Byte() {&H90, 0, &H44, &HBB, 0, 0, &H3F, 0, &HFF, &HFE, 200, 0}, Main.mws(2).Get_Data(100, 12))
         Assert.Equal(New Byte() {&H4B, 0, 0, 0, 0, 5, 3, 1}, Main.mws(2).Get_Data(200, 8))
         Assert.False(Run(f, "Upload", 3, 1))
+        ' Bits written in order move on to the next byte after bit 7, as toBit does when reading.
+        Dim bits(1) As Byte, index As Integer = 0
+        For bit As Integer = 0 To 8
+            Call New clsVariableConversation().bittobytes(True, bit Mod 8, index, bits)
+        Next
+        Assert.Equal(New Byte() {255, 1}, bits)
     End Sub
 
     <Fact>
