@@ -83,11 +83,11 @@ Public Class FileTests
     Public Sub Language_SwitchesCaptionsGroupNamesAndIsStored()
         Dim fn As String = FileWithScale("")
         ClearRecent()
-        ' The template ships this row; StartTests deletes the main window's rows, so it is put back.
-        db.insertData("DELETE FROM text WHERE FormName = 'FRMMAIN' AND ControlName = 'FILEMENU' AND idLanguage = 2")
-        db.insertData("INSERT INTO text (idLanguage, FormName, ControlName, Text) VALUES (2, 'FRMMAIN', 'FILEMENU', 'Datei')")
-        idLanguage = 1
-        translate_form(Main)
+        ' The caption in both languages: the template ships only the German row, StartTests deletes
+        ' the main window's rows, and an English row stored while the window showed German would
+        ' hold "Datei".
+        db.insertData("DELETE FROM text WHERE FormName = 'FRMMAIN' AND ControlName = 'FILEMENU'")
+        db.insertData("INSERT INTO text (idLanguage, FormName, ControlName, Text) VALUES (1, 'FRMMAIN', 'FILEMENU', 'File'), (2, 'FRMMAIN', 'FILEMENU', 'Datei')")
         OpenFile(fn)
         Dim switchTo = Sub(id As Integer)
                            Dim item As New ToolStripMenuItem With {.Tag = id}
