@@ -731,7 +731,7 @@ Public Class clsDBconnector
         Dim tableCounter As Integer = 0
 
         'counter to detect when to seperate the SQL keyword part from  value part
-        Dim columnCounter As Integer = 0
+        Dim tableRowCounter As Integer = 0
 
         'Result holder
         Dim resultTable As DataTable = Nothing
@@ -856,7 +856,7 @@ Public Class clsDBconnector
             For Each col As DataColumn In resultTable.Columns
                 resultTableColumns.Add(col)
             Next
-            columnCounter = 0
+            tableRowCounter = 0
 
 
             If totalTableRows > 0 Then
@@ -924,19 +924,19 @@ Public Class clsDBconnector
                     'report progress to Ui thread
                     '*******************************
                     count.overallRowsWritten = rowCounter
-                    count.rowsWritten = columnCounter
-                    ' columnCounter counts the rows of the current table. Progress is reported on
+                    count.rowsWritten = tableRowCounter
+                    ' tableRowCounter counts the rows of the current table. Progress is reported on
                     ' the first two rows, on every 1000th row, or on every row for tables under
                     ' 10000 rows. The percent is measured against the estimate, so 50000 rows
                     ' written of an estimated 200000 reports 25. ReportProgress takes an Integer,
                     ' so the fraction is rounded.
-                    If columnCounter = 1 Or columnCounter Mod 1000 = 0 Or totalTableRows < 10000 Then backgroundWorker.ReportProgress((100 / count.estimatedOveralltableRows) * rowCounter, count)
+                    If tableRowCounter = 1 Or tableRowCounter Mod 1000 = 0 Or totalTableRows < 10000 Then backgroundWorker.ReportProgress((100 / count.estimatedOveralltableRows) * rowCounter, count)
 
-                    columnCounter += 1
+                    tableRowCounter += 1
                     rowCounter += 1
 
                     'wenn table > 10k Zeilen, dann jeweils Einfügeblöcke zu je 10k Zeilen erzeugen
-                    If columnCounter Mod 10000 = 0 Then
+                    If tableRowCounter Mod 10000 = 0 Then
                         sqlValuesPart.Remove(sqlValuesPart.Length - 2, 2)
                         If sqlValuesPart.ToString.EndsWith(", ") Then Debugger.Break()
                         fileWriter.WriteLine(Sqlstring.ToString & sqlValuesPart.ToString & ";" & vbNewLine & vbNewLine)
@@ -972,7 +972,7 @@ Public Class clsDBconnector
         selectconn.Close()
 
         count.overallRowsWritten = rowCounter
-        count.rowsWritten = columnCounter
+        count.rowsWritten = tableRowCounter
         ' 100 percent is reported even after a cancellation.
         backgroundWorker.ReportProgress(100, count)
 
