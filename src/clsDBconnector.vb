@@ -700,7 +700,7 @@ Public Class clsDBconnector
         arguments.user = _srvUser.Clone()
         arguments.dataBase = _srvDatabase.Clone()
 
-        AddHandler bwRestore.DoWork, AddressOf bwRestoreWriteDumpFile
+        AddHandler bwRestore.DoWork, AddressOf bwRestoreReadDumpFile
         AddHandler bwRestore.ProgressChanged, AddressOf bwRestoreReportProgress
         AddHandler bwRestore.RunWorkerCompleted, Sub(s, ev) bwRestoreWorkDone(s, ev, runIfDone)
         bwRestore.RunWorkerAsync(arguments)
@@ -1017,7 +1017,7 @@ Public Class clsDBconnector
     ''' ends a line, with lines joined without a separator. Failing statements are recorded in
     ''' count.errors and the replay carries on.
     ''' </summary>
-    Private Sub bwRestoreWriteDumpFile(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub bwRestoreReadDumpFile(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         'MySQL only
 
         Dim arguments As MySQLrestoreArgumentsObject = e.Argument
