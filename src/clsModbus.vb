@@ -21,7 +21,7 @@ Public Class clsModbus
     Private WithEvents tmr As New System.Windows.Forms.Timer
 
 
-    Dim test As Byte
+    Dim transactionId As Byte
 
     Public Sub New(ByVal IP_Adress As String, ByVal Port As Integer)
         IP = IP_Adress
@@ -99,12 +99,12 @@ Public Class clsModbus
 
     Public Function GetData(ByVal Address As Integer, ByVal Length As Integer) As Byte()
         Try
-            ' test is the transaction id; it changes with every request, counting 1 to 255 and then
+            ' The transaction id changes with every request, counting 1 to 255 and then
             ' wrapping to 1. The protocol id in bytes 2 and 3 stays 0.
-            If test < 255 Then
-                test += 1
+            If transactionId < 255 Then
+                transactionId += 1
             Else
-                test = 1
+                transactionId = 1
             End If
 
 
@@ -113,7 +113,7 @@ Public Class clsModbus
             Dim DataArray((Length * 2) - 1) As Byte
 
             SendArray(0) = 0
-            SendArray(1) = test
+            SendArray(1) = transactionId
             SendArray(2) = 0
             SendArray(3) = 0
             SendArray(4) = 0
@@ -143,10 +143,10 @@ Public Class clsModbus
 
     Public Function ReadWriteData(ByVal Address As Integer, ByVal Data() As Byte, ByVal Length As Integer) As Byte()
         Try
-            If test < 255 Then
-                test += 1
+            If transactionId < 255 Then
+                transactionId += 1
             Else
-                test = 1
+                transactionId = 1
             End If
 
             Dim SendArray(Data.Length + 16) As Byte
@@ -154,7 +154,7 @@ Public Class clsModbus
             Dim DataArray((Length * 2) - 1) As Byte
 
             SendArray(0) = 0
-            SendArray(1) = test
+            SendArray(1) = transactionId
             SendArray(2) = 0
             SendArray(3) = 0
             SendArray(4) = 0
