@@ -11,10 +11,10 @@ Public Class frmAdjust2
         Me.Text = texte(36) & " " & Me.Text
         idscale = CInt(Split(Me.Tag, ";", 2)(0))
         Call translate_form(Me)
-        Dim database() As Byte = ReadBlock()
-        If Not database Is Nothing Then
-            TextBox1.Text = con.toSingle(database, 4)  'Empty scale
-            TextBox3.Text = con.toSingle(database, 12)  'Weight 1
+        Dim data() As Byte = ReadBlock()
+        If Not data Is Nothing Then
+            TextBox1.Text = con.toSingle(data, 4)  'Empty scale
+            TextBox3.Text = con.toSingle(data, 12)  'Weight 1
         End If
     End Sub
 
@@ -23,12 +23,12 @@ Public Class frmAdjust2
     ''' does not answer.
     ''' </summary>
     Private Function ReadBlock() As Byte()
-        Dim database() As Byte = frmMain.mws(idscale).Get_Data(&H244, 56)
-        If Not database Is Nothing Then
-            TextBox13.Text = con.toLong(database, 0)
-            TextBox15.Text = con.toSingle(database, &H30)
+        Dim data() As Byte = frmMain.mws(idscale).Get_Data(&H244, 56)
+        If Not data Is Nothing Then
+            TextBox13.Text = con.toLong(data, 0)
+            TextBox15.Text = con.toSingle(data, &H30)
         End If
-        Return database
+        Return data
     End Function
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick

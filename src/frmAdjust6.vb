@@ -18,29 +18,29 @@ Public Class frmAdjust6
         End If
         Call translate_form(Me)
         ' Get_Data may return Nothing. In that case all boxes are left empty.
-        Dim database() As Byte = frmMain.mws(idscale).Get_Data(&H244, 56)
+        Dim data() As Byte = frmMain.mws(idscale).Get_Data(&H244, 56)
         Dim pos As Integer
-        If Not database Is Nothing Then
+        If Not data Is Nothing Then
             ' Offset 0 holds the raw digit count shown under Digits. pos carries on from here into
             ' the empty-scale value.
-            TextBox13.Text = con.toLong(database, pos)
+            TextBox13.Text = con.toLong(data, pos)
             'Adjust settings
-            TextBox1.Text = con.toSingle(database, pos) 'Empty scale
+            TextBox1.Text = con.toSingle(data, pos) 'Empty scale
             ' Each weight after the first is preceded by a 4-byte flag field. This step skips that
             ' flag so the next read lands on the weight.
             pos += 4
-            TextBox3.Text = con.toSingle(database, pos)  'Weight 1
+            TextBox3.Text = con.toSingle(data, pos)  'Weight 1
             pos += 4
-            TextBox5.Text = con.toSingle(database, pos)  'Weight 2
+            TextBox5.Text = con.toSingle(data, pos)  'Weight 2
             pos += 4
-            TextBox7.Text = con.toSingle(database, pos)  'Weight 3
+            TextBox7.Text = con.toSingle(data, pos)  'Weight 3
             pos += 4
-            TextBox9.Text = con.toSingle(database, pos)  'Weight 4
+            TextBox9.Text = con.toSingle(data, pos)  'Weight 4
             pos += 4
-            TextBox11.Text = con.toSingle(database, pos)  'Weight 5
+            TextBox11.Text = con.toSingle(data, pos)  'Weight 5
             ' &H30 = 48, the first byte after the six 8-byte flag/weight pairs. The current weight
             ' is read from there, which is why the read asks for 56 bytes.
-            TextBox15.Text = con.toSingle(database, &H30)
+            TextBox15.Text = con.toSingle(data, &H30)
         End If
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -269,11 +269,11 @@ Public Class frmAdjust6
         ' Polling is skipped while LockMWS is set. Only the digit count and the current weight are
         ' refreshed, so values the operator is typing into the weight boxes are not overwritten.
         If Not LockMWS Then
-            Dim database() As Byte = frmMain.mws(idscale).Get_Data(&H244, 56)
-            If Not database Is Nothing Then
+            Dim data() As Byte = frmMain.mws(idscale).Get_Data(&H244, 56)
+            If Not data Is Nothing Then
                 ' pos starts at 0 on every tick, so the digit count is always read from offset 0.
-                TextBox13.Text = con.toLong(database, pos)
-                TextBox15.Text = (con.toSingle(database, &H30))
+                TextBox13.Text = con.toLong(data, pos)
+                TextBox15.Text = (con.toSingle(data, &H30))
             End If
         End If
     End Sub
