@@ -45,8 +45,8 @@ Public Class frmAboutNew
     End Sub
 
     Private Sub frmAboutNew_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
-        ' 27 is Escape. In autoclose mode it closes at once, without fading.
-        If e.KeyCode = 27 Then
+        ' In autoclose mode Escape closes at once, without fading.
+        If e.KeyCode = Keys.Escape Then
             If autoclose Then
                 reallyexit = True
                 Me.Close()
