@@ -54,21 +54,21 @@ Public Class frmAboutTelbevel
     End Sub
 
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
-        Dim la As Integer = 20
-        Dim ta As Integer = 5
+        Dim plusx As Integer = 20
+        Dim plusy As Integer = 5
         If OP Then
             ' Key presses and clicks during opening are discarded.
             CL = False
             If Me.Width < maxx Then
-                Me.Width = Me.Width + la
+                Me.Width = Me.Width + plusx
                 ' Moving by half the growth keeps the window centered.
-                Me.Left = Me.Left - la / 2
+                Me.Left = Me.Left - plusx / 2
             End If
             If Me.Height < maxy Then
-                Me.Height = Me.Height + ta
-                ' ta / 2 is 2.5, so Top is rounded on assignment and the vertical centering can
+                Me.Height = Me.Height + plusy
+                ' plusy / 2 is 2.5, so Top is rounded on assignment and the vertical centering can
                 ' drift by a pixel.
-                Me.Top = Me.Top - ta / 2
+                Me.Top = Me.Top - plusy / 2
             End If
 
             If Me.Width >= maxx And Me.Height >= maxy Then
@@ -83,13 +83,13 @@ Public Class frmAboutTelbevel
         If CL Then
             OP = False
             If Me.Width > 30 Then
-                Me.Width = Me.Width - la
-                Me.Left = Me.Left + la / 2
+                Me.Width = Me.Width - plusx
+                Me.Left = Me.Left + plusx / 2
             End If
 
             If Me.Height > 30 Then
-                Me.Height = Me.Height - ta
-                Me.Top = Me.Top + ta / 2
+                Me.Height = Me.Height - plusy
+                Me.Top = Me.Top + plusy / 2
             End If
 
             ' The close check is looser than the shrink floor of 30, so both dimensions can meet
