@@ -265,17 +265,17 @@ Public Class HeaderFooterLine
 
         Dim ta As TextItem
         Dim tas As SizeF
-        Dim werte As Single
-        Dim wertb As Single
+        Dim maxWidth As Single
+        Dim maxHeight As Single
 
         For Each ta In Me.TextItems
 
             tas = ta.getDrawingSize(g)
-            If tas.Width > werte Then
-                werte = tas.Width
+            If tas.Width > maxWidth Then
+                maxWidth = tas.Width
             End If
-            If tas.Height > wertb Then
-                wertb = tas.Height
+            If tas.Height > maxHeight Then
+                maxHeight = tas.Height
             End If
         Next
 
@@ -284,15 +284,15 @@ Public Class HeaderFooterLine
         For Each la In Me.LineItems
 
             tas = la.getDrawingSize(g)
-            If tas.Width > werte Then
-                werte = tas.Width
+            If tas.Width > maxWidth Then
+                maxWidth = tas.Width
             End If
-            If tas.Height > wertb Then
-                wertb = tas.Height
+            If tas.Height > maxHeight Then
+                maxHeight = tas.Height
             End If
         Next
 
-        Return New SizeF(werte, wertb + MarginTop + MarginBottom)
+        Return New SizeF(maxWidth, maxHeight + MarginTop + MarginBottom)
 
     End Function
 
