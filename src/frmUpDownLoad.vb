@@ -113,7 +113,7 @@ Public Class frmUpDownLoad
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
-        Dim latin As Boolean
+        Dim failed As Boolean
         Dim notset As Boolean = True
         Dim scale As Int32, parametergroup As Int32
         LockMWS = True
@@ -138,14 +138,14 @@ Public Class frmUpDownLoad
                         frmStatus.ProgressBar1.Value = Progress.Value
                         ' One failed pair marks the whole run as failed, but the remaining pairs
                         ' are still processed.
-                        If Not Download(scales(scale), Groups(parametergroup)) Then latin = True
+                        If Not Download(scales(scale), Groups(parametergroup)) Then failed = True
 
 
                     Next
                 Next
                 frmStatus.Close()
                 If Not notset Then
-                    If latin Then
+                    If failed Then
                         MsgBox(texte(8), MsgBoxStyle.Critical)
                     Else
                         MsgBox(texte(9), MsgBoxStyle.Information)
@@ -162,13 +162,13 @@ Public Class frmUpDownLoad
                         End If
 
                         frmStatus.ProgressBar1.Value = Progress.Value
-                        If Not Upload(scales(scale), Groups(parametergroup)) Then latin = True
+                        If Not Upload(scales(scale), Groups(parametergroup)) Then failed = True
 
                     Next
                 Next
                 frmStatus.Close()
                 If Not notset Then
-                    If latin Then
+                    If failed Then
                         MsgBox(texte(10), MsgBoxStyle.Critical)
                     Else
                         MsgBox(texte(11), MsgBoxStyle.Information)
@@ -204,11 +204,11 @@ Public Class frmUpDownLoad
                         frmStatus.ProgressBar1.Value = Progress.Value
                         Progress.Value += 1
                         If Not Compare(scales(scale), Groups(parametergroup)) Then
-                            latin = True
+                            failed = True
                             Exit For
                         End If
                     Next
-                    If latin Then Exit For
+                    If failed Then Exit For
                     ' Summed over all scales so the "no differences" message shows only when every
                     ' scale matched.
                     count += g.Rows.Count
@@ -224,7 +224,7 @@ Public Class frmUpDownLoad
                 Next
                 frmStatus.Close()
                 If Not notset Then
-                    If latin Then
+                    If failed Then
                         MsgBox(texte(20), MsgBoxStyle.Critical)
                     Else
                         ' When differences were found, the diff windows are the only feedback.
