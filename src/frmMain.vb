@@ -543,7 +543,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub OpenFile(ByVal fn As String)
         Dim sql As String
-        Dim zyk As Single
+        Dim fileVersion As Single
         Dim old_db As String = db_Filename
         Call saveLastWindows()
 
@@ -564,8 +564,8 @@ Public Class frmMain
         ' Parameter 9 holds the file format version. The opened file's value (db1) is compared
         ' with the template database's value (db). NullToZero treats a missing value as version 0.
         sql = "SELECT value FROM parameter WHERE idparameter = 9"
-        zyk = NullToZero(db1.queryScalar(sql))
-        If CSng(NullToZero(db.queryScalar(sql))) > zyk Then
+        fileVersion = NullToZero(db1.queryScalar(sql))
+        If CSng(NullToZero(db.queryScalar(sql))) > fileVersion Then
             Dim Msg As MsgBoxResult = MsgBox(texte(17), MsgBoxStyle.YesNoCancel)
             If Msg = MsgBoxResult.Yes Then
                 db1.disconnect()
@@ -590,7 +590,7 @@ Public Class frmMain
                 If dt.Rows.Count > 0 Then
                     For i = 0 To dt.Rows.Count - 1
                         row = dt.Rows(i)
-                        If zyk >= 2 Then
+                        If fileVersion >= 2 Then
                             sql = "INSERT INTO scale (idscale, idScaletype, description, number, serialno, ipaddress, netMask, Gateway) VALUES(" & row("idScale") & ", " & row("idScaletype") & ", '" & SqlText(row("description")) & "', " & row("number") & ", '" & SqlText(row("serialno")) & "', '" & SqlText(row("ipaddress")) & "', '" & SqlText(row("netMask")) & "', '" & SqlText(row("Gateway")) & "')"
                             db1.insertData(sql)
                         Else
